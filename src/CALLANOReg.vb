@@ -63,7 +63,7 @@ Module CALLANOReg
     End Function
 
     ''' <summary>
-    ''' Returns 1 if the key does not exist, and then every OGATA_ value is left unchanged.
+    ''' Returns 1 if the key does not exist, and then every VALMEDEX_ value is left unchanged.
     ''' </summary>
     Public Function Reg_Read() As Integer
 
@@ -92,12 +92,12 @@ Module CALLANOReg
         End If
 
         wstr = DirectCast(rkey.GetValue("pakyuyovb"), String)
-        OGATA_KEYSTR = wstr
+        VALMEDEX_KEYSTR = wstr
 
-        ' This key sets OGATA_KEY to 999 and both limits to -1. Any other key sets OGATA_KEY to 99
+        ' This key sets VALMEDEX_KEY to 999 and both limits to -1. Any other key sets VALMEDEX_KEY to 99
         ' and takes the limits from GKEYMISE and GKEYJYU as Reg_Writ stored them.
-        If Trim(OGATA_KEYSTR) = "YOUR-MASTER-KEY" Then
-            OGATA_KEY = 999
+        If Trim(VALMEDEX_KEYSTR) = "YOUR-MASTER-KEY" Then
+            VALMEDEX_KEY = 999
 
             '個々に設定されている値
             OGATAMAXMISE = -1
@@ -108,7 +108,7 @@ Module CALLANOReg
             OGATAMAXMISE = rkey.GetValue("GKEYMISE")
             OGATAMAXJYU = rkey.GetValue("GKEYJYU")
             '個々に設定されている値
-            OGATA_KEY = 99
+            VALMEDEX_KEY = 99
         End If
 
         'クローズ

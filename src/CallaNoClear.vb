@@ -19,9 +19,9 @@ Module CallaNoClear
         DA.最終更新日付 = Format(Now, "yyyy/MM/dd")      '     最終更新日付
         DA.初回データ登録日 = Format(Now, "yyyy/MM/dd")      '      初回データ登録日
         DA.ER_String = ""             '  Ｅ＿String
-        ' Only this record takes O_YMD from FormSrv.OGATA_SV. The other records below set a fixed
+        ' Only this record takes O_YMD from FormSrv.VALMEDEX_SV. The other records below set a fixed
         ' O_YMD.
-        If FormSrv.OGATA_SV = 0 Then
+        If FormSrv.VALMEDEX_SV = 0 Then
             DA.O_YMD = "#"
         Else
             DA.O_YMD = "'"

@@ -51,8 +51,8 @@ Module CallaNoUPD
         Access_JetSET(db)
         DA.ER_String = ""
 
-        If OGATA_SV = 0 Then   ' ｱｸｾｽ?
-            ' Jet reads #...# as a date literal, e.g. #yyyy/MM/dd#. With OGATA_SV not 0, the same
+        If VALMEDEX_SV = 0 Then   ' ｱｸｾｽ?
+            ' Jet reads #...# as a date literal, e.g. #yyyy/MM/dd#. With VALMEDEX_SV not 0, the same
             ' text is sent in single quotes instead.
             DA.O_YMD = "#"
         Else

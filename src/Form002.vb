@@ -284,7 +284,7 @@ Public Class Form002
                         End If
                         ' Val reads the leading digits, so "201401" gives 2014. Anything
                         ' non-numeric gives 0 and fails the 1950 check.
-                        iYy = CInt(Val(Left(DA.年月, 4)))
+                        iYy = CInt(Val(Microsoft.VisualBasic.Left(DA.年月, 4)))
                         If iYy < 1950 Then
                             MsgBox("処理 年月を確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
                             Ichi = 1
@@ -867,7 +867,7 @@ Public Class Form002
                 If Val(Format(WDA.開始Date, "yyyy")) > 1950 Then
                     WDA.年月 = Format(WDA.開始Date, "yyyyMM")
                 End If
-                iYy = CInt(Val(Left(WDA.年月, 4)))
+                iYy = CInt(Val(Microsoft.VisualBasic.Left(WDA.年月, 4)))
                 If iYy < 1950 Then
                     MsgBox("処理 年月を確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
                     Ichi = 1

@@ -542,7 +542,7 @@ Public Class Form003
                         End If
 
                         ' Years before 1950 are rejected, and so is an empty 年月, which reads as 0.
-                        Key = Val(Left(DA.年月, 4))
+                        Key = Val(Microsoft.VisualBasic.Left(DA.年月, 4))
                         If Key < 1950 Then
                             MsgBox("処理 年月を確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
                             Inp_MChk = 1
@@ -1526,7 +1526,7 @@ Public Class Form003
                     WorkData.年月 = Format(WorkData.開始Date, "yyyyMM")
                 End If
 
-                IX = Val(Left(WorkData.年月, 4))
+                IX = Val(Microsoft.VisualBasic.Left(WorkData.年月, 4))
                 If IX < 1950 Then
                     MsgBox("処理 年月を確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
                     WK_KEY = 1

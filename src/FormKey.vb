@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' Key entry dialog. It always ends by disposing itself. A caller reads OGATA_KEY afterwards: 1
+''' Key entry dialog. It always ends by disposing itself. A caller reads VALMEDEX_KEY afterwards: 1
 ''' when closed or declined, 0 after trial is chosen, 999 after a valid key is recorded.
 ''' </summary>
 Public Class FormKey
@@ -76,9 +76,9 @@ Public Class FormKey
             End Select
             If chk = 1 Then
                 Dim Res As Integer = 0
-                ' When OGATA_OVER is not 0 no prompt is shown, and a failed key is taken as Yes,
+                ' When VALMEDEX_OVER is not 0 no prompt is shown, and a failed key is taken as Yes,
                 ' meaning trial mode.
-                If OGATA_OVER = 0 Then
+                If VALMEDEX_OVER = 0 Then
                     ' Sno 0 (OK button) says the key is wrong before offering trial. Sno 1 (trial
                     ' button) only offers trial. Any other value leaves Mes empty.
                     Select Case (Sno)
@@ -182,8 +182,8 @@ Public Class FormKey
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub EndButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EndButton.Click
-        ' Closing without a choice leaves OGATA_KEY at 1.
-        OGATA_KEY = 1
+        ' Closing without a choice leaves VALMEDEX_KEY at 1.
+        VALMEDEX_KEY = 1
         Me.Dispose()
     End Sub
 
@@ -370,20 +370,20 @@ Public Class FormKey
             OGATAMAXJYU = 2 : LJYU = OGATAMAXJYU
         End If
         chk = KEY_Chk(Key_Str, LMISE, LJYU, 1)
-        ' On trial, both global limits are reset to 0. OGATA_KEY becomes 0 whatever Reg_Writ
+        ' On trial, both global limits are reset to 0. VALMEDEX_KEY becomes 0 whatever Reg_Writ
         ' returns.
         If chk < 0 Then
             OGATAMAXMISE = 0
             OGATAMAXJYU = 0
             chk = Reg_Writ(Key_Str, LMISE, LJYU)
-            OGATA_KEY = 0
+            VALMEDEX_KEY = 0
         ElseIf chk = 0 Then
             chk = Reg_Writ(Key_Str, LMISE, LJYU)
-            ' OGATA_KEY becomes 999 only when Reg_Writ returns 0. On any other result it keeps its
+            ' VALMEDEX_KEY becomes 999 only when Reg_Writ returns 0. On any other result it keeps its
             ' earlier value.
-            If chk = 0 Then OGATA_KEY = 999
+            If chk = 0 Then VALMEDEX_KEY = 999
         Else
-            OGATA_KEY = 1
+            VALMEDEX_KEY = 1
         End If
         Me.Dispose()
     End Sub
@@ -404,13 +404,13 @@ Public Class FormKey
         If chk < 0 Then
             OGATAMAXMISE = 0
             OGATAMAXJYU = 0
-            OGATA_KEY = 0
+            VALMEDEX_KEY = 0
         ElseIf chk = 0 Then
             chk = Reg_Writ(Key_Str, LMISE, LJYU)
-            ' OGATA_KEY becomes 999 only when Reg_Writ returns 0.
-            If chk = 0 Then OGATA_KEY = 999
+            ' VALMEDEX_KEY becomes 999 only when Reg_Writ returns 0.
+            If chk = 0 Then VALMEDEX_KEY = 999
         Else
-            OGATA_KEY = 1
+            VALMEDEX_KEY = 1
         End If
         Me.Dispose()
     End Sub

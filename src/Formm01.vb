@@ -28,18 +28,18 @@ Public Class Formm01
         MAX_CNT = 0
         Err_Modify = 0
         MAX_CNT = CallaNoDB00.KyuD000_Max(wTblName)
-        ' When KyuD000_Max reports a value above zero and OGATA_KEY is not 999, new shops are
-        ' blocked. OGATA_OVER is set, the New button is disabled and the mode is forced to modify
+        ' When KyuD000_Max reports a value above zero and VALMEDEX_KEY is not 999, new shops are
+        ' blocked. VALMEDEX_OVER is set, the New button is disabled and the mode is forced to modify
         ' (ACT_NO 1). Any other case restores register mode. The result is always 0.
-        If MAX_CNT > 0 And FormSrv.OGATA_KEY <> 999 Then
-            FormSrv.OGATA_OVER = 1
+        If MAX_CNT > 0 And FormSrv.VALMEDEX_KEY <> 999 Then
+            FormSrv.VALMEDEX_OVER = 1
             ACT_NO = 1
             With NewButton
                 .Enabled = False
                 .BackColor = Color.DarkOrange
             End With
         Else
-            FormSrv.OGATA_OVER = 0
+            FormSrv.VALMEDEX_OVER = 0
             ACT_NO = 0
             With NewButton
                 .Enabled = True

@@ -17,7 +17,7 @@ Public Class Formm02
     Dim StartY As Integer = 0
 
     ''' <summary>
-    ''' Blocks new registrations when the count from KyuD000_Max exceeds 1 and OGATA_KEY is not 999.
+    ''' Blocks new registrations when the count from KyuD000_Max exceeds 1 and VALMEDEX_KEY is not 999.
     ''' It also sets ACT_NO to 1, taking the form out of add mode. Returns 1 when blocked. File_Open
     ''' ignores the result, so a block does not stop the form opening.
     ''' </summary>
@@ -26,14 +26,14 @@ Public Class Formm02
         Dim iMax As Long = 0
         Dim iTable As Integer = 0
         iMax = KyuD000_Max(Uri_str)
-        If iMax > 1 And OGATA_KEY <> 999 Then
-            OGATA_OVER = 1
+        If iMax > 1 And VALMEDEX_KEY <> 999 Then
+            VALMEDEX_OVER = 1
             ACT_NO = 1
             NewButton.Enabled = False
             NewButton.BackColor = Color.Ivory
             iTable = 1
         Else
-            OGATA_OVER = 0
+            VALMEDEX_OVER = 0
             ACT_NO = 0
             NewButton.Enabled = True
             NewButton.BackColor = Color.Aqua

@@ -1,0 +1,4 @@
+Namespace Back
+    Public Class BrowseFolder
+    End Class
+End Namespace
