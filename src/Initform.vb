@@ -34,7 +34,7 @@ Public Class Initform
     ''' InitApplication runs only on the first activation, because the loop below sets Activestate
     ''' to 1 and later activations skip it.
     ''' </summary>
-    Private Sub Initform_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub Initform_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         Dim Ret As Integer = 0
 
         If Activestate = 0 Then
