@@ -236,7 +236,7 @@ As Long
     Cursor.Current = System.Windows.Forms.Cursors.Default
     ' A nonzero result from File_Open closes the form before it can be used.
     If xBc <> 0 Then
-      Me.Dispose()
+      Me.Close()
       Exit Sub
     End If
     On Error Resume Next
@@ -256,7 +256,7 @@ As Long
   End Sub
 
   Private Sub EndButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EndButton.Click
-    Me.Dispose()
+    Me.Close()
   End Sub
 
   Private Sub OKButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OKButton.MouseDown

@@ -1705,7 +1705,7 @@ Public Class Form001
                 col(Sno) = New DataGridViewTextBoxColumn
                 col(Sno).DataPropertyName = "色"
                 col(Sno).HeaderText = "色"
-                col(Sno).Width = 0
+                col(Sno).Width = col(Sno).MinimumWidth
                 col(Sno).Visible = False
 
                 '--------------------
@@ -2390,7 +2390,7 @@ Public Class Form001
     '-----------------------------------
     Private Sub Form001_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' File_Open runs here, after Load, so the form is already on screen while the tables open.
-        ' On failure the form is disposed. This also resets the wait cursor that Load set.
+        ' On failure the form is closed. This also resets the wait cursor that Load set.
         Dim HENSUU As Integer
         HENSUU = File_Open()
         Me.Cursor = Cursors.Default
@@ -2429,7 +2429,7 @@ Public Class Form001
     End Sub
 
     Private Sub EndButton_Click(sender As Object, e As EventArgs) Handles EndButton.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     '--------------------

@@ -618,7 +618,7 @@ Public Class Form002
                 On Error Resume Next
                 ActTuki.Focus()
             Else
-                Me.Dispose()
+                Me.Close()
             End If
             Active_chk = 1      '0=初期  1=更新中  2=更新終！
         End If
@@ -652,7 +652,7 @@ Public Class Form002
     End Sub
 
     Private Sub EndButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EndButton.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>

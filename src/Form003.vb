@@ -1207,7 +1207,7 @@ Public Class Form003
             Select Case IX
                 'ファイルOPEN
                 Case 0
-                    ' A nonzero result from either step disposes the form before the user can act.
+                    ' A nonzero result from either step closes the form before the user can act.
                     stRTN = File_Open()
                     '  仮給与一覧OPEN
                 Case 1
@@ -1226,7 +1226,7 @@ Public Class Form003
             On Error Resume Next   ' エラーが発生してもここで処理中断せず次の行へ
             ActTuki.Focus()        ' 処理年月にフォーカスセットする。
         Else
-            Me.Dispose()
+            Me.Close()
         End If
 
 
@@ -1274,7 +1274,7 @@ Public Class Form003
         End With
     End Sub
     Private Sub EndButton_Click(sender As Object, e As EventArgs) Handles EndButton.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
     '***************************************************************
     '   確定ボタン

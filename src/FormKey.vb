@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' Key entry dialog. It always ends by disposing itself. A caller reads VALMEDEX_KEY afterwards: 1
+''' Key entry dialog. It always ends by closing itself. A caller reads VALMEDEX_KEY afterwards: 1
 ''' when closed or declined, 0 after trial is chosen, 999 after a valid key is recorded.
 ''' </summary>
 Public Class FormKey
@@ -184,7 +184,7 @@ Public Class FormKey
     Private Sub EndButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EndButton.Click
         ' Closing without a choice leaves VALMEDEX_KEY at 1.
         VALMEDEX_KEY = 1
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -385,7 +385,7 @@ Public Class FormKey
         Else
             VALMEDEX_KEY = 1
         End If
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
@@ -412,6 +412,6 @@ Public Class FormKey
         Else
             VALMEDEX_KEY = 1
         End If
-        Me.Dispose()
+        Me.Close()
     End Sub
 End Class

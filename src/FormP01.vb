@@ -562,7 +562,7 @@ Public Class FormP01
 
     End Sub
     Private Sub EndButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EndButton.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub FormP01_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -605,7 +605,7 @@ Public Class FormP01
             NCode.Focus()
 
         Else
-            Me.Dispose()
+            Me.Close()
         End If
 
 

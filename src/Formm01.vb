@@ -692,14 +692,14 @@ Public Class Formm01
             i = File_Open()
             '待機カーソルをもとにもどす
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-            ' On failure the form is disposed instead of being used.
+            ' On failure the form is closed instead of being used.
             If i = 0 Then
                 Tcode.Text = Next_Code(1)
                 ' From here on any error in this handler, such as a failed focus, is ignored.
                 On Error Resume Next
                 meidat.Focus()
             Else
-                Me.Dispose()
+                Me.Close()
             End If
             Active_chk = 1
         End If
@@ -727,7 +727,7 @@ Public Class Formm01
     Private Sub EndButton_Click(ByVal sender As System.Object, _
                             ByVal e As System.EventArgs) Handles EndButton.Click
 
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

@@ -944,7 +944,7 @@ Public Class Formm02
             Column(iRec) = New DataGridViewTextBoxColumn()
             Column(iRec).DataPropertyName = "店名"
             Column(iRec).HeaderText = "店名"
-            Column(iRec).Width = 0
+            Column(iRec).Width = Column(iRec).MinimumWidth
 
             For iCol = 0 To iMax
                 meidat.Columns.Add(Column(iCol)) '列を追加します.
@@ -1122,7 +1122,7 @@ Public Class Formm02
                 On Error Resume Next
                 meidat.Focus()
             Else
-                Me.Dispose()
+                Me.Close()
             End If
             Active_chk = 1
         End If
@@ -1156,7 +1156,7 @@ Public Class Formm02
         End With
     End Sub
     Private Sub EndButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EndButton.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>

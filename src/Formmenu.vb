@@ -175,11 +175,9 @@ Public Class Formmenu
             VALMEDEX_KEY = 0
             Dim f00 As New FormKey
             f00.ShowDialog(Me)
-            ' Application.Exit does not end this method, so Exit Sub stops the rest of Load from
-            ' running after the user declines the key.
+            ' End stops the program here, inside Load, when the user declines the key.
             If VALMEDEX_KEY = 1 Then
-                System.Windows.Forms.Application.Exit()
-                Exit Sub
+                End
             End If
         End If
 
