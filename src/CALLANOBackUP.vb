@@ -70,7 +70,7 @@ Public Class CALLANOBackUP
             If Status <> 0 Then
               wBKF.登録番号 = 1
               wBKF.元フォルダ = wDS.DBPATH
-              wBKF.MHDB = wDS.OLEDBMSourceName
+              wBKF.MHDB = wDS.MSourceName
               Status = DBBackUP_GINS(wBKF)
             Else
               Call Text_DSP(wBKF)
@@ -123,9 +123,11 @@ Public Class CALLANOBackUP
 
   End Function
 
-  Private Declare Function CopyFile Lib "kernel32" Alias "CopyFileA" _
-(ByVal SrcFile As String, ByVal DestFile As String, ByVal Exists As Long) _
-As Long
+  ' Managed copy in place of kernel32's CopyFileA: Exists 0 allows overwriting, nonzero is success.
+  Private Function CopyFile(ByVal SrcFile As String, ByVal DestFile As String, ByVal Exists As Long) As Long
+    System.IO.File.Copy(SrcFile, DestFile, Exists = 0)
+    Return 1
+  End Function
 
   Private Sub Text_Copy(ByRef DA As DBBackUP_F)
     Dim wTEX As TextBox
