@@ -1,8 +1,12 @@
 ' The start that makes the databases, and the stores, months and queries the jobs keep in them.
 Public Class DatabaseTests
     <Fact>
-    Public Sub InitApplication_MakesBothDatabasesWithTheirTables_AndASecondStartKeepsTheRows()
-        Dim folder As String = NewDataFolder()
+    Public Sub TheSplash_MakesBothDatabasesWithTheirTables_AndASecondStartKeepsTheRows()
+        FormSrv.G_PATH = IO.Path.Combine(IO.Path.GetTempPath(), "brarolia-" & Guid.NewGuid().ToString("N"))
+        Using splash As New Initform  ' as Formmenu_Load shows it
+            splash.Show()
+        End Using
+        Dim folder As String = UCase(FormSrv.G_PATH & FormSrv.jetDBDirectry).Replace("\"c, "/"c)
         Assert.True(IO.File.Exists(folder & "/給与管理.mdb"))
         Assert.True(IO.File.Exists(folder & "/給与一時.mdb"))
         Dim er As String = ""
