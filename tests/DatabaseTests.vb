@@ -48,7 +48,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub MonthRow_ReadsBackItsTimesThroughCallaNoCopy()
+    Public Sub MonthRow_ReadsBackItsTimesThroughCallaNoCopy_UntilItIsDeleted()
         NewDataFolder()
         Dim da As CallaNoType.明細_F
         CallaNoClear.明細_Clear(da, 0)
@@ -65,6 +65,9 @@ Public Class DatabaseTests
         Assert.Equal("17:45", Format(back.終業(0, 1), "HH:mm"))
         Assert.Equal("00:30", Format(back.休憩(1), "HH:mm"))
         Assert.Equal("18:00", Format(back.基本退社, "HH:mm"))
+
+        Assert.Equal(0, LBaseDel.明細_GDEL(back))
+        Assert.Equal(1, CallaNoInp.明細_Ginput(back))
     End Sub
 
     <Fact>
