@@ -27,8 +27,8 @@ Namespace Global.CrystalDecisions.Windows.Forms
         Public ActiveViewIndex As Integer
         Public SelectionFormula As String = ""
         Public ViewTimeSelectionFormula As String = ""
-        Public ReadOnly NameLabel As New System.Windows.Forms.Label
-        Public ReadOnly Rows As New System.Windows.Forms.DataGridView
+        Private ReadOnly NameLabel As New System.Windows.Forms.Label
+        Private ReadOnly Rows As New System.Windows.Forms.DataGridView
         Private mSource As Object
 
         Public Sub New()
