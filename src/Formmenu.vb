@@ -48,9 +48,11 @@ Public Class Formmenu
                     Case 0
                         Dim f001 As New Form001
                         f001.ShowDialog(Me)
+                        f001.Dispose()
                     Case 1
                         Dim f002 As New Form002
                         f002.ShowDialog(Me)
+                        f002.Dispose()
                     Case 2
                     Case 3
                     Case 4
@@ -60,9 +62,11 @@ Public Class Formmenu
                     Case 0
                         Dim f003 As New Form003
                         f003.ShowDialog(Me)
+                        f003.Dispose()
                     Case 1
                         Dim P01 As New FormP01
                         P01.ShowDialog(Me)
+                        P01.Dispose()
                     Case 2
                     Case 3
                     Case 4
@@ -74,9 +78,11 @@ Public Class Formmenu
                     Case 0
                         Dim M02 As New Formm02
                         M02.ShowDialog(Me)
+                        M02.Dispose()
                     Case 1
                         Dim M01 As New Formm01
                         M01.ShowDialog(Me)
+                        M01.Dispose()
                     Case 2
                     Case 3
                     Case 4
@@ -87,6 +93,7 @@ Public Class Formmenu
                     Case 0              'データバックアップ
                         Dim F01 As New CALLANOBackUP
                         F01.ShowDialog(Me)
+                        F01.Dispose()
                     Case 1
                     Case 2
                     ' Only button 5 of menu 3 reaches this case, the one Menu_Set labels as the
@@ -175,6 +182,7 @@ Public Class Formmenu
             VALMEDEX_KEY = 0
             Dim f00 As New FormKey
             f00.ShowDialog(Me)
+            f00.Dispose()
             ' End stops the program here, inside Load, when the user declines the key.
             If VALMEDEX_KEY = 1 Then
                 End
@@ -309,6 +317,7 @@ Public Class Formmenu
         VALMEDEX_KEY = 0
         Dim f00 As New FormKey
         f00.ShowDialog(Me)
+        f00.Dispose()
 
         If VALMEDEX_KEY = 1 Then
             System.Windows.Forms.Application.Exit()                           ' --> 終了
