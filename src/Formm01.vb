@@ -515,6 +515,7 @@ Public Class Formm01
 
     Private Sub Grid_Clear()
         With meidat
+            .CurrentCell = Nothing
             .Columns.Clear()  ' 再設定のためすべてクリア
             .Rows.Clear()
         End With

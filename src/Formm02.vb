@@ -801,6 +801,7 @@ Public Class Formm02
     Private Sub Grid_Clear()
 
         With meidat
+            .CurrentCell = Nothing
             .Columns.Clear()     ' 既に作成されているカラムも消去
             .Rows.Clear()        ' 既に作成されている行も消去
         End With
