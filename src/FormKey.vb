@@ -361,14 +361,14 @@ Public Class FormKey
         Dim LMISE, LJYU, chk As Integer
         '
         LMISE = 0 : LJYU = 0
-        ' The limits passed on are 1 store and 2 employees only when the global was 0 on entry.
-        ' Otherwise the local value stays 0.
+        ' A limit still 0 becomes 1 store and 2 employees; the limits in force are passed on.
         If OGATAMAXMISE = 0 Then
-            OGATAMAXMISE = 1 : LMISE = OGATAMAXMISE
+            OGATAMAXMISE = 1
         End If
         If OGATAMAXJYU = 0 Then
-            OGATAMAXJYU = 2 : LJYU = OGATAMAXJYU
+            OGATAMAXJYU = 2
         End If
+        LMISE = OGATAMAXMISE : LJYU = OGATAMAXJYU
         chk = KEY_Chk(Key_Str, LMISE, LJYU, 1)
         ' On trial, both global limits are reset to 0. VALMEDEX_KEY becomes 0 whatever Reg_Writ
         ' returns.
@@ -394,16 +394,17 @@ Public Class FormKey
         '
         LMISE = 0 : LJYU = 0
         If OGATAMAXMISE = 0 Then
-            OGATAMAXMISE = 1 : LMISE = OGATAMAXMISE
+            OGATAMAXMISE = 1
         End If
         If OGATAMAXJYU = 0 Then
-            OGATAMAXJYU = 2 : LJYU = OGATAMAXJYU
+            OGATAMAXJYU = 2
         End If
+        LMISE = OGATAMAXMISE : LJYU = OGATAMAXJYU
         chk = KEY_Chk(Key_Str, LMISE, LJYU, 0)
-        ' Unlike the trial button, accepting trial here does not call Reg_Writ.
         If chk < 0 Then
             OGATAMAXMISE = 0
             OGATAMAXJYU = 0
+            chk = Reg_Writ(Key_Str, LMISE, LJYU)
             VALMEDEX_KEY = 0
         ElseIf chk = 0 Then
             chk = Reg_Writ(Key_Str, LMISE, LJYU)

@@ -71,6 +71,23 @@ Public Class MasterTests
     End Sub
 
     <Fact>
+    Public Sub TrialThroughTheKeyCheck_KeepsTheTrialLimits_AtTheStartAndFromTheMenu()
+        Registry.CurrentUser.DeleteSubKeyTree("Software\BraroLia", False)
+        FormSrv.VALMEDEX_OVER = 1  ' a wrong key runs as a trial with no prompt
+        For Each limits In {0L, 1L}  ' 0: the first start; 1: the menu, with the limits already read
+            FormSrv.OGATAMAXMISE = limits : FormSrv.OGATAMAXJYU = 2 * limits
+            Using dialog As New FormKey
+                dialog.TKey0.Text = "abcd"
+                CallPrivate(dialog, "OkButton_Click", Nothing, EventArgs.Empty)
+            End Using
+            Assert.Equal({1L, 2L}, {FormSrv.OGATAMAXMISE, FormSrv.OGATAMAXJYU})
+            FormSrv.OGATAMAXMISE = 0 : FormSrv.OGATAMAXJYU = 0
+            Assert.Equal(0, CALLANOReg.Reg_Read())
+            Assert.Equal({1L, 2L}, {FormSrv.OGATAMAXMISE, FormSrv.OGATAMAXJYU})
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Registry_IsMissingAtTheFirstStart_ThenHoldsTheTrialLimits()
         Registry.CurrentUser.DeleteSubKeyTree("Software\BraroLia", False)
         Assert.Equal(1, CALLANOReg.Reg_Read())
