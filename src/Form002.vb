@@ -278,7 +278,9 @@ Public Class Form002
                 Case 1
                     With Me.ActTuki
                         ' The text is expected as yyyy/MM, because "/01" is appended as the day.
-                        DA.開始Date = CDate(Format(LibMain.strDate(Trim(.Text) & "/01"), "yyyy/MM/dd"))
+                        If IsDate(LibMain.strDate(Trim(.Text) & "/01")) Then
+                            DA.開始Date = CDate(Format(LibMain.strDate(Trim(.Text) & "/01"), "yyyy/MM/dd"))
+                        End If
                         If Len(Trim(.Text)) > 0 Then
                             DA.年月 = Format(DA.開始Date, "yyyyMM")
                         End If

@@ -271,6 +271,9 @@ Public Class Form003
         With TMoney8
             .Text = ""
         End With
+        With Total
+            .Text = ""
+        End With
     End Sub
 
     '***************************************************************
@@ -535,7 +538,9 @@ Public Class Form003
                 Case 1
                     With ActTuki
                         ' "2014/01" gives 開始Date "2014/01/01" and 年月 "201401".
-                        DA.開始Date = Format(strDate(Trim(.Text) & "/" & "01"), "yyyy/MM/dd")
+                        If IsDate(strDate(Trim(.Text) & "/" & "01")) Then
+                            DA.開始Date = Format(strDate(Trim(.Text) & "/" & "01"), "yyyy/MM/dd")
+                        End If
 
                         If Len(Trim(.Text)) > 0 Then
                             DA.年月 = Format(DA.開始Date, "yyyyMM")
@@ -745,7 +750,7 @@ Public Class Form003
                 meidat.Columns.Add(meisai(IX))
 
                 '読込み属性
-                If IX > 0 And IX <> 7 Then
+                If IX <> 7 Then
                     meisai(IX).ReadOnly = True
                 End If
 
@@ -803,6 +808,7 @@ Public Class Form003
                 Do While DR.Read()
                     店_Aditm = 0
                     Call 店_Copy(WM店, DR)
+                    MIse_One = MIse_One + 1
 
                     ' Mise_LIst_Click splits items on the colon, so they must keep the form
                     ' 店NO:店名.
@@ -1571,6 +1577,7 @@ Public Class Form003
                 Select Case e.ColumnIndex
                     ' 印
                     Case 0
+                        .CommitEdit(DataGridViewDataErrorContexts.Commit)
                         WK_KEY = 明細_PDisp(WorkData, 0)
                 End Select
             End If

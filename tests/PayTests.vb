@@ -105,11 +105,14 @@ Public Class PayTests
         Next
         Using screen As New Form003
             Assert.Equal(0, CInt(CallPrivate(screen, "File_POpen")))
+            Assert.Equal(0, CInt(CallPrivate(screen, "File_Open")))
+            Assert.Equal("1", Trim(screen.NCode.Text))  ' the only store is filled in
             Dim month As CallaNoType.明細_F
             CallaNoClear.明細_Clear(month, 0)
             month.店NO = 1 : month.年月 = "202403"
             Assert.Equal(0, CInt(CallPrivate(screen, "明細_Disp", month)))
             Assert.Equal(2, screen.meidat.RowCount)
+            Assert.Equal({"印", "手当金額"}, screen.meidat.Columns.Cast(Of Windows.Forms.DataGridViewColumn)().Where(Function(c) Not c.ReadOnly).Select(Function(c) c.HeaderText))
             Assert.Equal("23,250", Trim(screen.Total.Text))
             ' 17,000 and 6,250 split into notes and coins, counted together.
             Assert.Equal({"1", "2", "3", "0", "2", "1"}, {Trim(screen.Tmoney0.Text), Trim(screen.TMoney1.Text), Trim(screen.TMoney2.Text), Trim(screen.TMoney3.Text), Trim(screen.TMoney4.Text), Trim(screen.TMoney5.Text)})
@@ -117,6 +120,9 @@ Public Class PayTests
             screen.meidat.Item(0, 1).Value = False
             Assert.Equal(0, CInt(CallPrivate(screen, "明細_PDisp", month, 1)))
             Assert.Equal(0, CInt(CallPrivate(screen, "Print_Out", "給与一覧", "\給与一覧.rpt")))
+            screen.meidat.Item(0, 0).Value = False
+            Assert.Equal(0, CInt(CallPrivate(screen, "明細_PDisp", month, 0)))
+            Assert.Equal("", Trim(screen.Total.Text))  ' no row ticked
         End Using
         Dim doc = ShownReport()
         Assert.EndsWith("給与一覧.rpt", doc.FileName)
