@@ -1038,12 +1038,13 @@ Public Class Form001
                     If Format(DA.終業(0, LFNo), "HH:mm") > Format(DA.基本退社, "HH:mm") Then
                         '残業.    1
                         If Format(DA.始業(0, LFNo), "HH:mm") > Format(DA.基本退社, "HH:mm") Then
-                            DA.残業(LFNo) = DA.残業(LFNo) + Time_Keisan(Format(DA.始業(0, LFNo), "HH:mm"),
+                            DA.残業(LFNo) = Time_Keisan(Format(DA.始業(0, LFNo), "HH:mm"),
                                              Format(DA.終業(0, LFNo), "HH:mm"))
                             Call 残業_ADD(DA, DA.残業(LFNo))
                         Else
                             '就業・残業.    1
-                            DA.就業(LFNo) = Time_Keisan(Format(DA.始業(0, LFNo), "HH:mm"),
+                            DA.就業(LFNo) = Time_Keisan(IIf(Format(DA.基本出勤, "HH:mm") > Format(DA.始業(0, LFNo), "HH:mm"),
+                                            Format(DA.基本出勤, "HH:mm"), Format(DA.始業(0, LFNo), "HH:mm")),
                                              Format(DA.基本退社, "HH:mm"))
                             Call 就業_ADD(DA, DA.就業(LFNo))
                             DA.残業(LFNo) = Time_Keisan(Format(DA.基本退社, "HH:mm"),
@@ -1105,16 +1106,17 @@ Public Class Form001
                     If Format(DA.終業(1, LFNo), "HH:mm") > Format(DA.基本退社, "HH:mm") Then
                         If Format(DA.始業(1, LFNo), "HH:mm") > Format(DA.基本退社, "HH:mm") Then
                             '残業. 
-                            DA.残業(LFNo) = DA.残業(LFNo) + Time_Keisan(Format(DA.始業(1, LFNo), "HH:mm"),
+                            DA.残業(LFNo) = Time_Keisan(Format(DA.始業(1, LFNo), "HH:mm"),
                                             Format(DA.終業(1, LFNo), "HH:mm"))
                             Call 残業_ADD(DA, DA.残業(LFNo))
                         Else
                             ' 2
-                            DA.就業(LFNo) = Time_Keisan(Format(DA.始業(1, LFNo), "HH:mm"),
+                            DA.就業(LFNo) = Time_Keisan(IIf(Format(DA.基本出勤, "HH:mm") > Format(DA.始業(1, LFNo), "HH:mm"),
+                                            Format(DA.基本出勤, "HH:mm"), Format(DA.始業(1, LFNo), "HH:mm")),
                                             Format(DA.基本退社, "HH:mm"))
                             Call 就業_ADD(DA, DA.就業(LFNo))
                             '残業. 
-                            DA.残業(LFNo) = DA.残業(LFNo) + Time_Keisan(Format(DA.基本退社, "HH:mm"),
+                            DA.残業(LFNo) = Time_Keisan(Format(DA.基本退社, "HH:mm"),
                                                   Format(DA.終業(1, LFNo), "HH:mm"))
                             Call 残業_ADD(DA, DA.残業(LFNo))
                         End If
@@ -1171,16 +1173,17 @@ Public Class Form001
                     If Format(DA.終業(2, LFNo), "HH:mm") > Format(DA.基本退社, "HH:mm") Then
                         '残業. 
                         If Format(DA.始業(2, LFNo), "HH:mm") > Format(DA.基本退社, "HH:mm") Then
-                            DA.残業(LFNo) = DA.残業(LFNo) + Time_Keisan(Format(DA.始業(2, LFNo), "HH:mm"),
+                            DA.残業(LFNo) = Time_Keisan(Format(DA.始業(2, LFNo), "HH:mm"),
                                             Format(DA.終業(2, LFNo), "HH:mm"))
                             Call 残業_ADD(DA, DA.残業(LFNo))
                         Else
                             '就業2.
-                            DA.就業(LFNo) = Time_Keisan(Format(DA.始業(2, LFNo), "HH:mm"),
+                            DA.就業(LFNo) = Time_Keisan(IIf(Format(DA.基本出勤, "HH:mm") > Format(DA.始業(2, LFNo), "HH:mm"),
+                                            Format(DA.基本出勤, "HH:mm"), Format(DA.始業(2, LFNo), "HH:mm")),
                                             Format(DA.基本退社, "HH:mm"))
                             Call 就業_ADD(DA, DA.就業(LFNo))
                             '残業.
-                            DA.残業(LFNo) = DA.残業(LFNo) + Time_Keisan(Format(DA.基本退社, "HH:mm"),
+                            DA.残業(LFNo) = Time_Keisan(Format(DA.基本退社, "HH:mm"),
                             Format(DA.終業(2, LFNo), "HH:mm"))
                             Call 残業_ADD(DA, DA.残業(LFNo))
                         End If
@@ -1246,7 +1249,7 @@ Public Class Form001
             ' A whole result such as 40 × 17.5 = 700 is the same in both modes.
             If LEN_S.切上捨 = 0 Then
                 ' 分計算
-                DA.定時金額 = DA.定時金額 + Fix(DA.定時分 * (DA.基本時間給 / 60))
+                DA.定時金額 = DA.定時金額 + Fix(DA.定時分 * DA.基本時間給 / 60)
             Else
                 tmp = DA.定時分 * (DA.基本時間給 / 60)
                 If tmp - Math.Floor(tmp) <> 0 Then
@@ -1262,7 +1265,7 @@ Public Class Form001
         ' Overtime pay follows the same rule, using 基本残業給 in place of the hourly rate.
         If DA.残業分 <> 0 Then
             If LEN_S.切上捨 = 0 Then
-                DA.残業金額 = DA.残業金額 + Fix((DA.残業分 * (DA.基本残業給 / 60)))
+                DA.残業金額 = DA.残業金額 + Fix(DA.残業分 * DA.基本残業給 / 60)
             Else
                 tmp = DA.残業分 * (DA.基本残業給 / 60)
                 If tmp - Math.Floor(tmp) <> 0 Then
@@ -2398,7 +2401,7 @@ Public Class Form001
             On Error Resume Next
             ActTuki.Focus()
         Else
-            Dispose()
+            Me.Close()
         End If
     End Sub
 
@@ -2550,7 +2553,7 @@ Public Class Form001
                     ' 終業
 
                     .CurrentCell.Value = Time_TInput(.CurrentCell.Value)
-                    If Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(3, e.RowIndex).Value), "HHmm") Then
+                    If Not IsDate(.CurrentCell.Value) OrElse Not IsDate(.Item(3, e.RowIndex).Value) OrElse Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(3, e.RowIndex).Value), "HHmm") Then
                         ' 修正で始業>終業
                         MsgBox("退勤時間を確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
                         .CurrentCell.Value = "00:00"
@@ -2568,7 +2571,7 @@ Public Class Form001
                     ' Shift 2's start is compared with shift 1's end, so shifts must be in order
                     ' and must not overlap. Example: if shift 1 ends at 13:00, a shift 2 start of
                     ' 12:30 gives "1230" < "1300" and is reset.
-                    If Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(4, e.RowIndex).Value), "HHmm") Then
+                    If Not IsDate(.CurrentCell.Value) OrElse Not IsDate(.Item(4, e.RowIndex).Value) OrElse Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(4, e.RowIndex).Value), "HHmm") Then
                         ' 修正で始業>終業
                         MsgBox("退勤時間を確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
                         .CurrentCell.Value = "00:00"
@@ -2582,7 +2585,7 @@ Public Class Form001
 
                 Case 6
                     .CurrentCell.Value = Time_TInput(.CurrentCell.Value)
-                    If Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(5, e.RowIndex).Value), "HHmm") Then
+                    If Not IsDate(.CurrentCell.Value) OrElse Not IsDate(.Item(5, e.RowIndex).Value) OrElse Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(5, e.RowIndex).Value), "HHmm") Then
                         ' 修正で始業>終業
                         MsgBox("退勤時間を確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
                         .CurrentCell.Value = "00:00"
@@ -2595,7 +2598,7 @@ Public Class Form001
                 Case 7
                     ' ３Start
                     .CurrentCell.Value = Time_TInput(.CurrentCell.Value)
-                    If Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(6, e.RowIndex).Value), "HHmm") Then
+                    If Not IsDate(.CurrentCell.Value) OrElse Not IsDate(.Item(6, e.RowIndex).Value) OrElse Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(6, e.RowIndex).Value), "HHmm") Then
                         ' 修正で始業>終業
                         MsgBox("退勤時間を確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
                         .CurrentCell.Value = "00:00"
@@ -2608,7 +2611,7 @@ Public Class Form001
                 Case 8
                     ' ３End
                     .CurrentCell.Value = Time_TInput(.CurrentCell.Value)
-                    If Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(7, e.RowIndex).Value), "HHmm") Then
+                    If Not IsDate(.CurrentCell.Value) OrElse Not IsDate(.Item(7, e.RowIndex).Value) OrElse Format(CDate(.CurrentCell.Value), "HHmm") < Format(CDate(.Item(7, e.RowIndex).Value), "HHmm") Then
                         ' 修正で始業>終業
                         MsgBox("退勤時間を確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
                         .CurrentCell.Value = "00:00"
@@ -2849,10 +2852,9 @@ ENDPOINT:
             Exit Sub
         End If
 
-        ' The prompt shows the month of 開始Date, but the key being deleted, 年月, comes from 終了Date.
-        ' The two differ when the period crosses a month end.
+        ' The prompt names the month of 終了Date, which gives the key being deleted, 年月.
         MSG_BOX = skanma(SumArr.従業員NO, Tcode.MaxLength, 0) & Trim(SumArr.従業員名)
-        MSG_BOX = MSG_BOX & "[" & Format(SumArr.開始Date, "yyyy年MM月") & "]"
+        MSG_BOX = MSG_BOX & "[" & Format(SumArr.終了Date, "yyyy年MM月") & "]"
 
         RecvCount = MsgBox(MSG_BOX & "の情報を" & vbCrLf & "[削除]しますか。",
                                    MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2,

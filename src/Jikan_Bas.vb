@@ -93,10 +93,10 @@ Module Jikan_Bas
             DA.定時分 = DA.定時分 + DefMin
 
             ' 8:30 less 0030 reaches 7:60 here, which becomes 8:00.
-            If DA.定時分 = 60 Then
+            While DA.定時分 >= 60
                 DA.定時時 = DA.定時時 + 1
-                DA.定時分 = 0
-            End If
+                DA.定時分 = DA.定時分 - 60
+            End While
 
         End If
 

@@ -23,16 +23,17 @@ Public Class PayTests
         Assert.Equal({1.0F, 35.0F}, {da.定時時, da.定時分})
     End Sub
 
-    ' A Form001 with its store, employee and month boxes filled and two days on the grid.
-    Private Function TimeScreen(ByVal roundUp As Integer) As Form001
+    ' A Form001 with its store, employee and month boxes filled and the days' break and shifts on the grid.
+    Private Function TimeScreen(ByVal roundUp As Integer, ByVal ParamArray days()() As String) As Form001
         Dim screen As New Form001
         screen.NCode.Text = "1" : screen.Tcode.Text = "1" : screen.TSthi.Text = "20"
         screen.ActTuki.Text = "2024/03" : screen.TInTime.Text = "09:00" : screen.TOutTime.Text = "18:00"
         screen.TJikyu.Text = "1,050" : screen.TZankyu.Text = "1,300"
         screen.Kyu_chk.Checked = False
         CallPrivate(screen, "Grid_Set")
-        screen.meidat.Rows.Add("21", "木", "00:00", "09:00", "19:25", "00:00", "00:00", "00:00", "00:00", "0")
-        screen.meidat.Rows.Add("22", "金", "00:00", "08:30", "12:00", "00:00", "00:00", "00:00", "00:00", "0")
+        For Each shifts In days
+            screen.meidat.Rows.Add({"21", "木"}.Concat(shifts).Concat({"0"}).ToArray())
+        Next
         screen.meidat.CurrentCell = screen.meidat.Item(3, 0)
         Dim rounding As CallaNoType.円以下_F
         rounding.切上捨 = roundUp
@@ -40,16 +41,21 @@ Public Class PayTests
         Return screen
     End Function
 
+    ' Data_Keisan's month as the screen computes it.
+    Private Function Calculated(ByVal screen As Form001) As CallaNoType.明細_F
+        Dim da As CallaNoType.明細_F
+        CallaNoClear.明細_Clear(da, 0)
+        Dim args() As Object = {da}
+        CallPrivate(screen, "Data_Keisan", args)
+        Return args(0)
+    End Function
+
     <Fact>
     Public Sub Calculation_SplitsAShiftAgainstTheBaseHours_AndRoundsTheYenPerTheCheckBox()
         For Each mode In {New With {.RoundUp = 0, .Overtime = 2491L}, New With {.RoundUp = 1, .Overtime = 2492L}}
-            Using screen As Form001 = TimeScreen(mode.RoundUp)
-                Dim args() As Object = {Nothing}
-                Dim da As CallaNoType.明細_F
-                CallaNoClear.明細_Clear(da, 0)
-                args(0) = da
-                CallPrivate(screen, "Data_Keisan", args)
-                da = args(0)
+            Using screen As Form001 = TimeScreen(mode.RoundUp, {"00:00", "09:00", "19:25", "00:00", "00:00", "00:00", "00:00"},
+                                                 {"00:00", "08:30", "12:00", "00:00", "00:00", "00:00", "00:00"})
+                Dim da As CallaNoType.明細_F = Calculated(screen)
                 ' Overtime: 18:00 to 19:25 and 08:30 to 09:00; the rest is regular.
                 Assert.Equal({12.0F, 0.0F, 1.0F, 55.0F}, {da.定時時, da.定時分, da.残業時, da.残業分})
                 Assert.Equal(2, da.出勤日数)
@@ -58,6 +64,29 @@ Public Class PayTests
                 Assert.Equal("202403", da.年月)
             End Using
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Calculation_CountsEachPieceOfADayOnce()
+        For Each workday In {New With {.Shifts = {"00:00", "08:30", "19:25", "00:00", "00:00", "00:00", "00:00"}, .Hours = {9.0F, 0.0F, 1.0F, 55.0F}},
+                         New With {.Shifts = {"00:00", "09:00", "12:00", "13:00", "19:00", "20:00", "21:00"}, .Hours = {8.0F, 0.0F, 2.0F, 0.0F}},
+                         New With {.Shifts = {"00:00", "18:30", "20:00", "20:30", "21:00", "00:00", "00:00"}, .Hours = {0.0F, 0.0F, 2.0F, 0.0F}}}
+            Using screen As Form001 = TimeScreen(0, workday.Shifts)
+                Dim da As CallaNoType.明細_F = Calculated(screen)
+                Assert.Equal(workday.Hours, {da.定時時, da.定時分, da.残業時, da.残業分})
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Calculation_CarriesTheMinutesLeftByABreak_AndTruncatesAWholeYenWhole()
+        ' 09:00 to 17:57 less a 0:30 break is 8:27; 27 minutes at 1,100 yen are 495 yen.
+        Using screen As Form001 = TimeScreen(0, {"00:30", "09:00", "17:57", "00:00", "00:00", "00:00", "00:00"})
+            screen.TJikyu.Text = "1,100" : screen.Kyu_chk.Checked = True
+            Dim da As CallaNoType.明細_F = Calculated(screen)
+            Assert.Equal({8.0F, 27.0F}, {da.定時時, da.定時分})
+            Assert.Equal(9295L, da.定時金額)
+        End Using
     End Sub
 
     <Fact>
