@@ -158,6 +158,8 @@ Module CallaNoDB00
             End With
             PDAT.ER_String = ""
         Catch excText As Exception
+            If dr IsNot Nothing Then dr.Close()
+            If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
             retn = -1
             PDAT.ER_String = excText.Message
@@ -454,6 +456,8 @@ Module CallaNoDB00
             End With
             PDAT.ER_String = ""
         Catch excText As Exception
+            If dr IsNot Nothing Then dr.Close()
+            If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
             retn = -1
             PDAT.ER_String = excText.Message
@@ -515,6 +519,8 @@ Module CallaNoDB00
             End With
             PDAT.ER_String = ""
         Catch excText As Exception
+            If dr IsNot Nothing Then dr.Close()
+            If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
             retn = -1
             PDAT.ER_String = excText.Message
@@ -670,6 +676,8 @@ Module CallaNoDB00
             End With
             ER_Code = ""
         Catch excText As Exception
+            If dr IsNot Nothing Then dr.Close()
+            If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
             retn = -1
             ER_Code = excText.Message

@@ -58,6 +58,8 @@ Module CallaNoDBP0
             End With
             PDAT.ER_String = ""
         Catch excText As Exception
+            If dr IsNot Nothing Then dr.Close()
+            If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
             retn = -1
             PDAT.ER_String = excText.Message

@@ -50,6 +50,8 @@ Module CallaNoInp
             End With
             MDBDBA.ER_String = ""
         Catch ex As Exception
+            If Myreader IsNot Nothing Then Myreader.Close()
+            If Myconnection IsNot Nothing Then Myconnection.Close()
             Sts = -1
             MDBDBA.ER_String = ex.Message
             ' Errors whose message contains 見つかりません are not shown, but the method still returns
@@ -117,6 +119,8 @@ Module CallaNoInp
             End With
             MDBDBA.ER_String = ""
         Catch ex As Exception
+            If Myreader IsNot Nothing Then Myreader.Close()
+            If Myconnection IsNot Nothing Then Myconnection.Close()
             Sts = -1
             MDBDBA.ER_String = ex.Message
             If InStr(MDBDBA.ER_String, "見つかりません") = 0 Then
@@ -168,6 +172,8 @@ Module CallaNoInp
             End With
             MDBDBA.ER_String = ""
         Catch ex As Exception
+            If Myreader IsNot Nothing Then Myreader.Close()
+            If Myconnection IsNot Nothing Then Myconnection.Close()
             Sts = -1
             MDBDBA.ER_String = ex.Message
             If InStr(MDBDBA.ER_String, "見つかりません") = 0 Then
@@ -218,6 +224,8 @@ Module CallaNoInp
             End With
             DAB.ER_String = ""
         Catch ex As Exception
+            If Myreader IsNot Nothing Then Myreader.Close()
+            If Myconnection IsNot Nothing Then Myconnection.Close()
             Sts = -1
             DAB.ER_String = ex.Message
             If InStr(DAB.ER_String, "見つかりません") = 0 Then
@@ -324,6 +332,8 @@ Module CallaNoInp
                     .SelectedIndex = 4
                 End If
             Catch ex As Exception
+                If Myreader IsNot Nothing Then Myreader.Close()
+                If Myconnection IsNot Nothing Then Myconnection.Close()
                 Sts = -1
                 DA.ER_String = ex.Message
                 If InStr(DA.ER_String, "見つかりません") = 0 Then

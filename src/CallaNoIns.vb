@@ -234,6 +234,7 @@ Module CallaNoIns
             ' an earlier message.
             DA.ER_String = ""
         Catch iterror As Exception
+            If CN IsNot Nothing Then CN.Close()
             従業員_GINS = 1
             ' The method returns 1 and shows the message with the table name, for example
             ' "<message>" then "[従業員マスタ]エラー".
@@ -376,6 +377,7 @@ Module CallaNoIns
             DA.ER_String = ""
 
         Catch iterror As Exception
+            If CN IsNot Nothing Then CN.Close()
             明細_GINS = 1
             DA.ER_String = iterror.Message
             MessageBox.Show(DA.ER_String & vbLf & "[" & TblName & "]エラー", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -86,6 +86,7 @@ Module CallaNoUPD
             Err_FLG = 0
             DA.ER_String = ""
         Catch ex As Exception
+            If MyOleDbCon IsNot Nothing Then MyOleDbCon.Close()
             DA.ER_String = ex.Message
             Err_FLG = 1
             DA.ER_String = ex.Message
@@ -220,6 +221,7 @@ Module CallaNoUPD
             Err_FLG = 0
             DA.ER_String = ""
         Catch ex As Exception
+            If MyOleDbCon IsNot Nothing Then MyOleDbCon.Close()
             DA.ER_String = ex.Message
             Err_FLG = 1
             DA.ER_String = ex.Message
@@ -287,6 +289,7 @@ Module CallaNoUPD
             Err_FLG = 0
             DA.ER_String = ""
         Catch ex As Exception
+            If MyOleDbCon IsNot Nothing Then MyOleDbCon.Close()
             DA.ER_String = ex.Message
             Err_FLG = 1
             DA.ER_String = ex.Message

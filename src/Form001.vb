@@ -537,6 +537,8 @@ Public Class Form001
                 DA.ER_String = ""
 
             Catch ex As Exception
+                If sDR IsNot Nothing Then sDR.Close()
+                If sCon IsNot Nothing Then sCon.Close()
                 ' 異常 1
                 ErCode = 1
                 DA.ER_String = ex.Message
@@ -750,6 +752,8 @@ Public Class Form001
             CGDA.ER_String = ""
 
         Catch ex As Exception
+            If sDR IsNot Nothing Then sDR.Close()
+            If sCon IsNot Nothing Then sCon.Close()
             ' 異常 -1
             ErCode = -1
             CGDA.ER_String = ex.Message

@@ -105,6 +105,8 @@ Public Class Form002
             End With
             DA.ER_String = ""
         Catch oExcept As Exception
+            If Dr IsNot Nothing Then Dr.Close()
+            If Cn IsNot Nothing Then Cn.Close()
             店_Input = 1
             DA.ER_String = oExcept.Message()
         End Try
@@ -561,6 +563,8 @@ Public Class Form002
             End With
             DA.ER_String = ""
         Catch oExcept As Exception
+            If Dr IsNot Nothing Then Dr.Close()
+            If Cn IsNot Nothing Then Cn.Close()
             hit = 1
             DA.ER_String = oExcept.Message()
         End Try

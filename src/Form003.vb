@@ -128,6 +128,8 @@ Public Class Form003
             DA.ER_String = ""
 
         Catch ex As Exception
+            If DR IsNot Nothing Then DR.Close()
+            If Con IsNot Nothing Then Con.Close()
             店_Input = 1                                    ' エラー時の処理
             DA.ER_String = ex.Message                           '/* エラーメッセージ */
 
@@ -970,6 +972,8 @@ Public Class Form003
             DA.ER_String = ""
 
         Catch ex As Exception
+            If DR IsNot Nothing Then DR.Close()
+            If Con IsNot Nothing Then Con.Close()
             明細_Disp = 1                                    ' エラー時の処理
             DA.ER_String = ex.Message                           '/* エラーメッセージ */
         End Try
@@ -1125,6 +1129,8 @@ Public Class Form003
                         DA.ER_String = ""
 
                     Catch ex As Exception
+                        If DR IsNot Nothing Then DR.Close()
+                        If Con IsNot Nothing Then Con.Close()
                         明細_PDisp = 1                                    ' エラー時の処理
                         DA.ER_String = ex.Message                           '/* エラーメッセージ */
                     End Try

@@ -166,6 +166,8 @@ Public Class FormP01
             WK.ER_String = ""
 
         Catch SQLexc As Exception
+            If Reader IsNot Nothing Then Reader.Close()
+            If Connection IsNot Nothing Then Connection.Close()
             rtn = -1
             WK.ER_String = SQLexc.Message
             ' The check uses binary comparison so that the module's Option Compare Text does not
@@ -294,6 +296,8 @@ Public Class FormP01
                 WK.ER_String = ""
 
             Catch SQLexc As Exception
+                If Reader IsNot Nothing Then Reader.Close()
+                If Connection IsNot Nothing Then Connection.Close()
                 rtn = 1
                 WK.ER_String = SQLexc.Message
                 MessageBox.Show(WK.ER_String, "メッセージ")
@@ -364,6 +368,8 @@ Public Class FormP01
             DA.ER_String = ""
 
         Catch SQLexc As Exception
+            If Reader IsNot Nothing Then Reader.Close()
+            If Connection IsNot Nothing Then Connection.Close()
             rtn = 1
             DA.ER_String = SQLexc.Message
 

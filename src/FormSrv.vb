@@ -266,6 +266,8 @@ Err_CHK:
             End With
             E_String = ""
         Catch oExcept As Exception
+            If ORDReader IsNot Nothing Then ORDReader.Close()
+            If MyConnection IsNot Nothing Then MyConnection.Close()
             LC = 1
             E_String = oExcept.Message
             ' Only this message text maps to 0. Any other wording, including the same error in
@@ -321,6 +323,8 @@ Err_CHK:
             End With
             E_String = ""
         Catch oExcept As Exception
+            If ORDReader IsNot Nothing Then ORDReader.Close()
+            If MyConnection IsNot Nothing Then MyConnection.Close()
             LC = 1
             E_String = oExcept.Message
             If InStr(E_String, "見つかりません") <> 0 Then
@@ -586,6 +590,7 @@ Err_CHK:
             LC = 0
             ER_String = ""
         Catch oExcept As Exception
+            If MyConnection IsNot Nothing Then MyConnection.Close()
             LC = 1
             ER_String = oExcept.Message
 
@@ -621,6 +626,7 @@ Err_CHK:
             LC = 0
             ER_String = ""
         Catch oExcept As Exception
+            If MyConnection IsNot Nothing Then MyConnection.Close()
             LC = 1
             ER_String = oExcept.Message
 

@@ -208,6 +208,8 @@ Public Class Formm01
             DA.ER_String = ""
 
         Catch ex As Exception
+            If Rs IsNot Nothing Then Rs.Close()
+            If Cnct IsNot Nothing Then Cnct.Close()
             'SQL実行時にExceptionが発生
             Err_Modify = 1
             DA.ER_String = ex.Message
@@ -313,6 +315,8 @@ Public Class Formm01
 
 
         Catch ex As Exception
+            If Rs IsNot Nothing Then Rs.Close()
+            If Cnct IsNot Nothing Then Cnct.Close()
             '例外が発生
             Err_Modify = 1
             MaxNO = ""
@@ -645,6 +649,8 @@ Public Class Formm01
             work.ER_String = ""
 
         Catch ex As Exception
+            If Rs IsNot Nothing Then Rs.Close()
+            If Cnct IsNot Nothing Then Cnct.Close()
             'SQL実行時にExceptionが発生
             err_modify = 1
             work.ER_String = ex.Message

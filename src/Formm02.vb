@@ -1059,6 +1059,8 @@ Public Class Formm02
             End With
             WDA.ER_String = ""
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
+            If cn IsNot Nothing Then cn.Close()
             iRtn = -1
             WDA.ER_String = ex.Message
             If InStr(WDA.ER_String, "見つかりません") = 0 Then

@@ -54,6 +54,7 @@ Module LBaseDel
             DA.ER_String = ""
 
         Catch ER As Exception
+            If OLECON IsNot Nothing Then OLECON.Close()
             ' Any failure, from opening the file to running the SQL, is reported only as 1 plus
             ' the exception message. The caller must read ER_String to tell causes apart.
             DA.ER_String = ER.Message
@@ -118,6 +119,7 @@ Module LBaseDel
             DA.ER_String = ""
 
         Catch ER As Exception
+            If OLECON IsNot Nothing Then OLECON.Close()
             DA.ER_String = ER.Message
             G_ERR = 1
         End Try
@@ -183,6 +185,7 @@ Module LBaseDel
             DA.ER_String = ""
 
         Catch ER As Exception
+            If OLECON IsNot Nothing Then OLECON.Close()
             DA.ER_String = ER.Message
             G_ERR = 1
         End Try
@@ -253,6 +256,7 @@ Module LBaseDel
             DA.ER_String = ""
 
         Catch ER As Exception
+            If OLECON IsNot Nothing Then OLECON.Close()
             DA.ER_String = ER.Message
             G_ERR = 1
         End Try
