@@ -261,7 +261,7 @@ Public Class CALLANOBackUP
     Me.Close()
   End Sub
 
-  Private Sub OKButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OKButton.MouseDown
+  Private Sub OKButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OKButton.Click
     Dim FD As DBBackUP_F
     Call DBBackUP_Clear(FD)
     Dim xBC As Integer

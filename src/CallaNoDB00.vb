@@ -166,6 +166,7 @@ Module CallaNoDB00
             If InStr(PDAT.ER_String, "見つかりません") <> 0 Then
                 I = -99
             Else
+                I = -99
                 MessageBox.Show(PDAT.ER_String & vbLf & " テーブル '" & tblname1 & " エラー", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
 
@@ -461,10 +462,11 @@ Module CallaNoDB00
             '    処理コード
             retn = -1
             PDAT.ER_String = excText.Message
-            ' A missing table gives Para - 99, the same rule as KyuH001_MaxNo.
+            ' A missing table, or any other error, gives Para - 99, the same rule as KyuH001_MaxNo.
             If InStr(PDAT.ER_String, "見つかりません") <> 0 Then
                 I = -99
             Else
+                I = -99
                 MessageBox.Show(PDAT.ER_String & vbLf & " テーブル '" & tblname1 & " エラー", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
 

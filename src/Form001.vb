@@ -178,17 +178,17 @@ Public Class Form001
                 ' 該当補助
                 Select Case DA.補助NO
                     Case 0
-                        ' CDate throws on a blank or non-time cell, so every time column must hold
-                        ' text it can parse. Grid_ADD fills each of them with "HH:mm".
-                        DA.休憩(sno) = CDate(Format(CDate(.Item(2, i).Value), "HH:mm"))
-                        DA.始業(DA.補助NO, sno) = CDate(Format(CDate(.Item(3, i).Value), "HH:mm"))
-                        DA.終業(DA.補助NO, sno) = CDate(Format(CDate(.Item(4, i).Value), "HH:mm"))
+                        ' A blank or non-time cell is stored as 00:00, which counts as no entry,
+                        ' as in Data_Keisan.
+                        DA.休憩(sno) = CDate(Format(CDate(IIf(IsDate(.Item(2, i).Value), .Item(2, i).Value, "00:00")), "HH:mm"))
+                        DA.始業(DA.補助NO, sno) = CDate(Format(CDate(IIf(IsDate(.Item(3, i).Value), .Item(3, i).Value, "00:00")), "HH:mm"))
+                        DA.終業(DA.補助NO, sno) = CDate(Format(CDate(IIf(IsDate(.Item(4, i).Value), .Item(4, i).Value, "00:00")), "HH:mm"))
                     Case 1
-                        DA.始業(DA.補助NO, sno) = CDate(Format(CDate(.Item(5, i).Value), "HH:mm"))
-                        DA.終業(DA.補助NO, sno) = CDate(Format(CDate(.Item(6, i).Value), "HH:mm"))
+                        DA.始業(DA.補助NO, sno) = CDate(Format(CDate(IIf(IsDate(.Item(5, i).Value), .Item(5, i).Value, "00:00")), "HH:mm"))
+                        DA.終業(DA.補助NO, sno) = CDate(Format(CDate(IIf(IsDate(.Item(6, i).Value), .Item(6, i).Value, "00:00")), "HH:mm"))
                     Case 2
-                        DA.始業(DA.補助NO, sno) = CDate(Format(CDate(.Item(7, i).Value), "HH:mm"))
-                        DA.終業(DA.補助NO, sno) = CDate(Format(CDate(.Item(8, i).Value), "HH:mm"))
+                        DA.始業(DA.補助NO, sno) = CDate(Format(CDate(IIf(IsDate(.Item(7, i).Value), .Item(7, i).Value, "00:00")), "HH:mm"))
+                        DA.終業(DA.補助NO, sno) = CDate(Format(CDate(IIf(IsDate(.Item(8, i).Value), .Item(8, i).Value, "00:00")), "HH:mm"))
                 End Select
             Next
         End With

@@ -567,6 +567,7 @@ Public Class Form002
             If Cn IsNot Nothing Then Cn.Close()
             hit = 1
             DA.ER_String = oExcept.Message()
+            MessageBox.Show(DA.ER_String, "メッセージ")
         End Try
         With Me.meidat
             .Visible = True
@@ -784,6 +785,14 @@ Public Class Form002
             .SelectionStart = 0
             .SelectionLength = .MaxLength
         End With
+    End Sub
+
+    ''' <summary>
+    ''' A changed store or month empties the grid, so rows loaded for one store and month are never
+    ''' saved under another; Enter loads them again.
+    ''' </summary>
+    Private Sub NCode_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NCode.TextChanged, ActTuki.TextChanged
+        Call Grid_Set()
     End Sub
 
     ''' <summary>

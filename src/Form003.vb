@@ -976,6 +976,7 @@ Public Class Form003
             If Con IsNot Nothing Then Con.Close()
             明細_Disp = 1                                    ' エラー時の処理
             DA.ER_String = ex.Message                           '/* エラーメッセージ */
+            MessageBox.Show(DA.ER_String, "メッセージ")
         End Try
         With meidat
             .Visible = True
@@ -1000,12 +1001,13 @@ Public Class Form003
         Call Access_JetSET(DB)
 
         ' With ActNO 1 the 給与一覧 work table is emptied first when it holds rows, so each print only
-        ' sees the records of this run.
+        ' sees the records of this run. If it cannot be emptied, nothing is printed.
         Dim pdbname As String = "給与一覧"
 
         '   ディレクトリ内の存在ファイル名のサーチ
         If KyuP00_Max(pdbname) > 0 And ActNO = 1 Then
             明細_PDisp = KyuP00_UPDEL(pdbname)
+            If 明細_PDisp <> 0 Then Exit Function
         End If
 
         Money_Clear()
@@ -1112,6 +1114,7 @@ Public Class Form003
                             End If
 
                             If 明細_PDisp <> 0 Then
+                                MessageBox.Show(WM給与.ER_String, "メッセージ")
                                 Exit Do
                             End If
 
@@ -1133,6 +1136,7 @@ Public Class Form003
                         If Con IsNot Nothing Then Con.Close()
                         明細_PDisp = 1                                    ' エラー時の処理
                         DA.ER_String = ex.Message                           '/* エラーメッセージ */
+                        MessageBox.Show(DA.ER_String, "メッセージ")
                     End Try
                 End If
 
@@ -1452,6 +1456,12 @@ Public Class Form003
             .SelectionLength = .MaxLength
         End With
 
+    End Sub
+    ' A changed store or month empties the list and the sums, so rows listed for one store and
+    ' month are never printed under another; Enter lists them again.
+    Private Sub NCode_TextChanged(sender As Object, e As EventArgs) Handles NCode.TextChanged, ActTuki.TextChanged
+        Call Grid_Set()
+        Call Money_Clear()
     End Sub
     Private Sub NCode_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles NCode.PreviewKeyDown
 

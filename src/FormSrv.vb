@@ -119,14 +119,14 @@ Module FormSrv
                         buf.年号NO = wagengono
                         buf.和暦名 = "昭和"
                         wfin = "1926/12/25"
-                        wstart = "1989/01/06"
+                        wstart = "1989/01/07"
                         buf.開始西暦 = CDate(Format$(wfin, "yyyy/MM/dd"))
                         buf.終了西暦 = CDate(Format$(wstart, "yyyy/MM/dd"))
                         buf.西暦 = 1925
                     Case 4
                         buf.年号NO = wagengono
                         buf.和暦名 = "平成"
-                        wfin = "1989/01/07"
+                        wfin = "1989/01/08"
                         wstart = "2100/12/31"
 
                         buf.開始西暦 = CDate(Format$(wfin, "yyyy/MM/dd"))
@@ -445,7 +445,7 @@ Err_CHK:
         Call Access_JetSET(DA)
 
         ' Run 0 creates the main database, run 1 the work database. Table_Set runs after each
-        ' creation that returns 0, and a non-zero result ends the loop.
+        ' creation that returns 0, and a non-zero result of either ends the loop.
         LD = 0
         LCNT = 0
         Do While LCNT <= 1
@@ -467,7 +467,7 @@ Err_CHK:
                 LD = Table_Set()
             End If
 
-            If LD <> 0 Then
+            If LD <> 0 Or LE <> 0 Then
                 Exit Do
             End If
             LCNT = LCNT + 1

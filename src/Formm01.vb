@@ -319,7 +319,7 @@ Public Class Formm01
             If Cnct IsNot Nothing Then Cnct.Close()
             '例外が発生
             Err_Modify = 1
-            MaxNO = ""
+            MaxNO = 0
             Token = ex.Message
         End Try
 
@@ -414,8 +414,8 @@ Public Class Formm01
         End If
 
         ' Whether the shop exists, as 店_Ginput reports it, picks the statement. A result of 0
-        ' leads to delete or update; any other result leads to insert. actno only chooses delete
-        ' over update.
+        ' leads to delete or update; any other result leads to insert, except in delete mode,
+        ' which returns that result. actno only chooses delete over update.
         If Err_Modify = 0 Then
             If actno = 2 Then
                 Err_Modify = LBaseDel.店_GDEL(DB_店)
@@ -423,7 +423,7 @@ Public Class Formm01
                 Err_Modify = CallaNoUPD.店_GUPD(wDA)
 
             End If
-        Else
+        ElseIf actno <> 2 Then
             Err_Modify = CallaNoIns.店_GINS(wDA)
         End If
 
@@ -861,8 +861,10 @@ Public Class Formm01
         End If
 
         ' Runs after success and failure alike. When new shops are limited it sets ACT_NO back to
-        ' 1, overriding the reset to register mode above.
+        ' 1, overriding the reset to register mode above, and the label and delete box follow it.
         Call Lice_Chk()
+        Del_Chk.Checked = False
+        Call BTN_TXT(ACT_NO)
 
         '待機カーソルをもとにもどす
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -876,10 +878,12 @@ Public Class Formm01
 
         With Del_Chk
             ' Checking the box arms delete mode, and the next grid click acts on the clicked row.
+            ' Unchecking it goes back to register mode.
             If .Checked = True Then
                 ACT_NO = 2
             Else
                 .Checked = False
+                ACT_NO = 0
             End If
         End With
         Call BTN_TXT(ACT_NO)

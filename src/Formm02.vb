@@ -642,8 +642,8 @@ Public Class Formm02
     End Sub
     ''' <summary>
     ''' The key in DA is looked up first. When 従業員_Ginput returns 0, the record is deleted (actno 2)
-    ''' or updated with TDA. Any other result inserts TDA. TDA is rebuilt from the form, not taken
-    ''' from DA.
+    ''' or updated with TDA. Any other result inserts TDA, except in delete mode, which returns that
+    ''' result. TDA is rebuilt from the form, not taken from DA.
     ''' </summary>
     Private Function Data_Act(ByRef DA As 従業員_F, ByVal actno As Integer) As Integer
         Dim chk As Integer = 0
@@ -668,7 +668,7 @@ Public Class Formm02
             Else
                 iRtn = 従業員_GUPD(TDA)
             End If
-        Else
+        ElseIf actno <> 2 Then
             iRtn = 従業員_GINS(TDA)
         End If
         Return iRtn
@@ -1298,11 +1298,13 @@ Public Class Formm02
                 Call Panel_VB(False)
             End If
             ' The buttons and the cursor are restored, and the limit is re-checked, whether or not
-            ' the save succeeded.
+            ' the save succeeded. The label and delete box follow the mode it sets.
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Call Button_VB(True)
             ' ライセンスのチェック
             Call Licen_Chk()
+            Del_Chk.Checked = False
+            Call BTN_TXT(ACT_NO)
         End If
         On Error Resume Next
         Tcode.Focus()

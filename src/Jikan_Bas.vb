@@ -231,7 +231,7 @@ Module Jikan_Bas
                     If Len(Trim(stime)) = 1 Then
                         StoreS = "0" & Right$("100" + Val(stime), 1) & ":00"
                     Else
-                        StoreS = "0" & Right$("100" + Val(stime), 2) & ":00"
+                        StoreS = Right$("100" + Val(stime), 2) & ":00"
                     End If
                 End If
             Else

@@ -601,7 +601,7 @@ Module LibMain
             If Len(ss) < 8 Then
                 ss = VB.Right(1000000 + VB.Val(ss), 6)
                 Dim gestr As String
-                If VB.Val(VB.Left(Symd, 2)) >= 90 Then
+                If VB.Val(VB.Left(ss, 2)) >= 90 Then
                     gestr = "19"
                 Else
                     gestr = "20"
@@ -761,10 +761,10 @@ Module LibMain
         If Kakaku < 0 Then
             ' Int floors, and negative amounts add 0.5 first, so -198.4 gives -198 and -198.6
             ' gives -199. Positive amounts are truncated, e.g. 1,985 at 10 gives 198.
-            S_Zeigaku = (CSng(wZeigaku) * S_Per) + 0.5
+            S_Zeigaku = (wZeigaku * CDec(S_Per)) + 0.5
         Else
 
-            S_Zeigaku = CSng(wZeigaku) * S_Per
+            S_Zeigaku = wZeigaku * CDec(S_Per)
         End If
 
         S_Zeigaku = Int(S_Zeigaku)
@@ -800,7 +800,7 @@ Module LibMain
         Dim ss1 As Integer
 
         Youbi_Ret = ""
-        Youbi_Ret = VB.WeekdayName(VB.Weekday(sDate, FirstDayOfWeek.Sunday), True, FirstDayOfWeek.System)
+        Youbi_Ret = VB.WeekdayName(VB.Weekday(sDate, FirstDayOfWeek.Sunday), True, FirstDayOfWeek.Sunday)
         ' Col is 1 for Sunday to 7 for Saturday, which Color_Get maps to red, blue or black.
         ss1 = VB.Weekday(sDate, FirstDayOfWeek.Sunday)
         If ss1 = 1 Then
