@@ -35,6 +35,32 @@ Public Class MasterTests
     End Sub
 
     <Fact>
+    Public Sub NextStoreNumber_IsZeroWhenTheStoresCannotBeRead()
+        FormSrv.G_PATH = IO.Path.Combine(IO.Path.GetTempPath(), "brarolia-" & Guid.NewGuid().ToString("N"))  ' no database there
+        Using screen As New Formm01
+            Assert.Equal("0", Trim(CStr(CallPrivate(screen, "Next_Code", 1))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteMode_EndsWhenUnticked_AndDeletesNoMissingRowByWritingOne()
+        NewDataFolder()
+        Using stores As New Formm01, employees As New Formm02
+            stores.Del_Chk.Checked = True
+            CallPrivate(stores, "Del_Chk_Click", Nothing, EventArgs.Empty)
+            Assert.Equal("削 除", stores.LBACT.Text)
+            stores.Del_Chk.Checked = False
+            CallPrivate(stores, "Del_Chk_Click", Nothing, EventArgs.Empty)
+            Assert.Equal("登 録", stores.LBACT.Text)
+
+            Assert.NotEqual(0, CInt(CallPrivate(stores, "Data_Act", Store(5, "", ""), 2)))
+            Assert.Equal(0L, CallaNoDB00.KyuD000_Max("店マスタ"))
+            Assert.NotEqual(0, CInt(CallPrivate(employees, "Data_Act", Employee(1, 5, ""), 2)))
+            Assert.Equal(0L, CallaNoDB00.KyuD000_Max("従業員マスタ"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TrialLimits_DisableNewAtOneStoreAndTwoEmployees()
         NewDataFolder()
         FormSrv.VALMEDEX_KEY = 0

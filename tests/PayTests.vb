@@ -6,6 +6,7 @@ Public Class PayTests
         Assert.Equal("09:00", Jikan_Bas.Time_TInput("9"))
         Assert.Equal("09:30", Jikan_Bas.Time_TInput("930"))
         Assert.Equal("17:45", Jikan_Bas.Time_TInput("1745"))
+        Assert.Equal("24:00", Jikan_Bas.Time_TInput("24"))
         Assert.Equal("01:30", Jikan_Bas.Time_Input("130"))
         Assert.Equal("00:05", Jikan_Bas.Time_Input("5"))
     End Sub
@@ -90,6 +91,22 @@ Public Class PayTests
     End Sub
 
     <Fact>
+    Public Sub Save_WritesTheMonth_WithABlankTimeCellAsNoEntry()
+        NewDataFolder()
+        Using screen As Form001 = TimeScreen(0, {"00:00", "09:00", "", "00:00", "00:00", "00:00", "00:00"})
+            Dim month As CallaNoType.明細_F
+            CallaNoClear.明細_Clear(month, 0)
+            month.店NO = 1 : month.従業員NO = 1 : month.年月 = "202403"
+            Assert.Equal(0, CInt(CallPrivate(screen, "Data_Act", month)))
+        End Using
+        Dim back As CallaNoType.明細_F
+        CallaNoClear.明細_Clear(back, 0)
+        back.店NO = 1 : back.従業員NO = 1 : back.年月 = "202403"
+        Assert.Equal(0, CallaNoInp.明細_Ginput(back))
+        Assert.Equal({"09:00", "00:00"}, {Format(back.始業(0, 1), "HH:mm"), Format(back.終業(0, 1), "HH:mm")})
+    End Sub
+
+    <Fact>
     Public Sub Allowance_IsSavedWithThePayTotal()
         NewDataFolder()
         Dim da As CallaNoType.明細_F
@@ -103,6 +120,8 @@ Public Class PayTests
             CallaNoClear.明細_Clear(month, 0)
             month.店NO = 1 : month.年月 = "202403"
             Assert.Equal(0, CInt(CallPrivate(screen, "Data_Act", month)))
+            screen.NCode.Text = "2"  ' another store: the rows of store 1 go
+            Assert.Equal(0, screen.meidat.RowCount)
         End Using
         Dim back As CallaNoType.明細_F
         CallaNoClear.明細_Clear(back, 0)
@@ -152,6 +171,10 @@ Public Class PayTests
             screen.meidat.Item(0, 0).Value = False
             Assert.Equal(0, CInt(CallPrivate(screen, "明細_PDisp", month, 0)))
             Assert.Equal("", Trim(screen.Total.Text))  ' no row ticked
+            screen.meidat.Item(0, 0).Value = True
+            Assert.Equal(0, CInt(CallPrivate(screen, "明細_PDisp", month, 0)))
+            screen.ActTuki.Text = "2024/04"  ' another month: the list and its sums go
+            Assert.Equal({0, ""}, {screen.meidat.RowCount, Trim(screen.Total.Text)})
         End Using
         Dim doc = ShownReport()
         Assert.EndsWith("給与一覧.rpt", doc.FileName)
