@@ -2652,6 +2652,16 @@ ENDPOINT:
         End With
     End Sub
 
+    ''' <summary>
+    ''' A changed store, employee or month empties the name, the days and the totals, so a month
+    ''' loaded for one employee is never saved under another; Enter loads it again.
+    ''' </summary>
+    Private Sub Tcode_TextChanged(sender As Object, e As EventArgs) Handles Tcode.TextChanged, NCode.TextChanged, ActTuki.TextChanged
+        TrName.Text = ""
+        Call Text_Clear()
+        Call Grid_Set()
+    End Sub
+
     Private Sub Tcode_GotFocus(sender As Object, e As EventArgs) Handles Tcode.GotFocus
         ' テキストすべて選択
         With Tcode
@@ -2785,8 +2795,8 @@ ENDPOINT:
 
     ''' <summary>
     ''' This checks the header, asks for confirmation with No as the default, then saves all three
-    ''' records. On success it clears the employee, the totals and the grid, but keeps the store and
-    ''' month for the next employee.
+    ''' records. With no month loaded for the employee shown, nothing is saved. On success it clears
+    ''' the employee, the totals and the grid, but keeps the store and month for the next employee.
     ''' </summary>
     Private Sub OKButton_Click(sender As Object, e As EventArgs) Handles OKButton.Click
         Dim RecvCount As Integer = 0
@@ -2795,6 +2805,11 @@ ENDPOINT:
         ' 処理：   + 入力退避
         ErCode = Inp_MChk(SumArr)
         If ErCode <> 0 Then
+            Exit Sub
+        End If
+        If meidat.RowCount = 0 Then
+            MsgBox("従業員コードを確認して下さい。", MsgBoxStyle.Exclamation, "メッセージ")
+            Tcode.Focus()
             Exit Sub
         End If
         RecvCount = MsgBox("[更新]しますか。", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2,

@@ -91,13 +91,15 @@ Public Class PayTests
     End Sub
 
     <Fact>
-    Public Sub Save_WritesTheMonth_WithABlankTimeCellAsNoEntry()
+    Public Sub Save_WritesTheMonth_WithABlankTimeCellAsNoEntry_AndAnotherEmployeeEmptiesIt()
         NewDataFolder()
         Using screen As Form001 = TimeScreen(0, {"00:00", "09:00", "", "00:00", "00:00", "00:00", "00:00"})
             Dim month As CallaNoType.明細_F
             CallaNoClear.明細_Clear(month, 0)
             month.店NO = 1 : month.従業員NO = 1 : month.年月 = "202403"
             Assert.Equal(0, CInt(CallPrivate(screen, "Data_Act", month)))
+            screen.Tcode.Text = "2"  ' another employee: the days shown go
+            Assert.Equal(0, screen.meidat.RowCount)
         End Using
         Dim back As CallaNoType.明細_F
         CallaNoClear.明細_Clear(back, 0)
