@@ -50,16 +50,13 @@ Public Class DatabaseTests
     <Fact>
     Public Sub MonthRow_ReadsBackItsTimesThroughCallaNoCopy_UntilItIsDeleted()
         NewDataFolder()
-        Dim da As CallaNoType.明細_F
-        CallaNoClear.明細_Clear(da, 0)
-        da.店NO = 1 : da.従業員NO = 2 : da.年月 = "202403" : da.締日 = "20"
+        Dim da As CallaNoType.明細_F = MonthRow(1, 2, "202403")
+        da.締日 = "20"
         da.基本出勤 = #9:00:00 AM# : da.基本退社 = #6:00:00 PM#
         da.始業(0, 1) = #9:15:00 AM# : da.終業(0, 1) = #5:45:00 PM# : da.休憩(1) = #12:30:00 AM#
         Assert.Equal(0, CallaNoIns.明細_GINS(da))
 
-        Dim back As CallaNoType.明細_F
-        CallaNoClear.明細_Clear(back, 0)
-        back.店NO = 1 : back.従業員NO = 2 : back.年月 = "202403"
+        Dim back As CallaNoType.明細_F = MonthRow(1, 2, "202403")
         Assert.Equal(0, CallaNoInp.明細_Ginput(back))
         Assert.Equal("09:15", Format(back.始業(0, 1), "HH:mm"))
         Assert.Equal("17:45", Format(back.終業(0, 1), "HH:mm"))
@@ -74,10 +71,7 @@ Public Class DatabaseTests
     Public Sub QuestionMarks_TakeTheirValuesInTheOrderTheyWereAdded()
         NewDataFolder()
         For Each row In {New With {.Store = 1, .Month = "202402"}, New With {.Store = 2, .Month = "202401"}}
-            Dim da As CallaNoType.明細_F
-            CallaNoClear.明細_Clear(da, 0)
-            da.店NO = row.Store : da.従業員NO = row.Store : da.年月 = row.Month
-            Assert.Equal(0, CallaNoIns.明細_GINS(da))
+            Assert.Equal(0, CallaNoIns.明細_GINS(MonthRow(row.Store, row.Store, row.Month)))
         Next
         Dim db As FormSrv.MDBDB_F
         FormSrv.Access_JetSET(db)

@@ -94,16 +94,11 @@ Public Class PayTests
     Public Sub Save_WritesTheMonth_WithABlankTimeCellAsNoEntry_AndAnotherEmployeeEmptiesIt()
         NewDataFolder()
         Using screen As Form001 = TimeScreen(0, {"00:00", "09:00", "", "00:00", "00:00", "00:00", "00:00"})
-            Dim month As CallaNoType.明細_F
-            CallaNoClear.明細_Clear(month, 0)
-            month.店NO = 1 : month.従業員NO = 1 : month.年月 = "202403"
-            Assert.Equal(0, CInt(CallPrivate(screen, "Data_Act", month)))
+            Assert.Equal(0, CInt(CallPrivate(screen, "Data_Act", MonthRow(1, 1, "202403"))))
             screen.Tcode.Text = "2"  ' another employee: the days shown go
             Assert.Equal(0, screen.meidat.RowCount)
         End Using
-        Dim back As CallaNoType.明細_F
-        CallaNoClear.明細_Clear(back, 0)
-        back.店NO = 1 : back.従業員NO = 1 : back.年月 = "202403"
+        Dim back As CallaNoType.明細_F = MonthRow(1, 1, "202403")
         Assert.Equal(0, CallaNoInp.明細_Ginput(back))
         Assert.Equal({"09:00", "00:00"}, {Format(back.始業(0, 1), "HH:mm"), Format(back.終業(0, 1), "HH:mm")})
     End Sub
@@ -111,23 +106,17 @@ Public Class PayTests
     <Fact>
     Public Sub Allowance_IsSavedWithThePayTotal()
         NewDataFolder()
-        Dim da As CallaNoType.明細_F
-        CallaNoClear.明細_Clear(da, 0)
-        da.店NO = 1 : da.従業員NO = 4 : da.年月 = "202403" : da.定時金額 = 9450 : da.残業金額 = 2491
+        Dim da As CallaNoType.明細_F = MonthRow(1, 4, "202403")
+        da.定時金額 = 9450 : da.残業金額 = 2491
         Assert.Equal(0, CallaNoIns.明細_GINS(da))
         Using screen As New Form002
             CallPrivate(screen, "Grid_Set")
             screen.meidat.Rows.Add("4", "山田", "9:00", "1:55", "1", "9,450", "2,491", "3,000", "0")
-            Dim month As CallaNoType.明細_F
-            CallaNoClear.明細_Clear(month, 0)
-            month.店NO = 1 : month.年月 = "202403"
-            Assert.Equal(0, CInt(CallPrivate(screen, "Data_Act", month)))
+            Assert.Equal(0, CInt(CallPrivate(screen, "Data_Act", MonthRow(1, 0, "202403"))))
             screen.NCode.Text = "2"  ' another store: the rows of store 1 go
             Assert.Equal(0, screen.meidat.RowCount)
         End Using
-        Dim back As CallaNoType.明細_F
-        CallaNoClear.明細_Clear(back, 0)
-        back.店NO = 1 : back.従業員NO = 4 : back.年月 = "202403"
+        Dim back As CallaNoType.明細_F = MonthRow(1, 4, "202403")
         Assert.Equal(0, CallaNoInp.明細_Ginput(back))
         Assert.Equal(3000L, back.手当金額)
         Assert.Equal(14941L, back.支給金額)
@@ -147,9 +136,8 @@ Public Class PayTests
         Assert.Equal(0, CallaNoIns.店_GINS(Store(1, "本店", "20")))
         For Each pay In {New With {.No = 1, .Amount = 17000L}, New With {.No = 2, .Amount = 6250L}}
             Assert.Equal(0, CallaNoIns.従業員_GINS(Employee(1, pay.No, "従業員" & pay.No)))
-            Dim da As CallaNoType.明細_F
-            CallaNoClear.明細_Clear(da, 0)
-            da.店NO = 1 : da.従業員NO = pay.No : da.年月 = "202403" : da.出勤日数 = 1
+            Dim da As CallaNoType.明細_F = MonthRow(1, pay.No, "202403")
+            da.出勤日数 = 1
             da.定時金額 = pay.Amount : da.支給金額 = pay.Amount
             Assert.Equal(0, CallaNoIns.明細_GINS(da))
         Next
@@ -157,9 +145,7 @@ Public Class PayTests
             Assert.Equal(0, CInt(CallPrivate(screen, "File_POpen")))
             Assert.Equal(0, CInt(CallPrivate(screen, "File_Open")))
             Assert.Equal("1", Trim(screen.NCode.Text))  ' the only store is filled in
-            Dim month As CallaNoType.明細_F
-            CallaNoClear.明細_Clear(month, 0)
-            month.店NO = 1 : month.年月 = "202403"
+            Dim month As CallaNoType.明細_F = MonthRow(1, 0, "202403")
             Assert.Equal(0, CInt(CallPrivate(screen, "明細_Disp", month)))
             Assert.Equal(2, screen.meidat.RowCount)
             Assert.Equal({"印", "手当金額"}, screen.meidat.Columns.Cast(Of Windows.Forms.DataGridViewColumn)().Where(Function(c) Not c.ReadOnly).Select(Function(c) c.HeaderText))

@@ -28,4 +28,11 @@ Friend Module TestData
         da.基本出勤 = #9:00:00 AM# : da.基本退社 = #6:00:00 PM#
         Return da
     End Function
+
+    Friend Function MonthRow(ByVal store As Integer, ByVal employee As Integer, ByVal yyyymm As String) As CallaNoType.明細_F
+        Dim da As CallaNoType.明細_F
+        CallaNoClear.明細_Clear(da, 0)
+        da.店NO = store : da.従業員NO = employee : da.年月 = yyyymm
+        Return da
+    End Function
 End Module
