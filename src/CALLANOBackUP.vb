@@ -90,8 +90,6 @@ Public Class CALLANOBackUP
     Dim ERM As String
 
     Dim Status As Integer
-    Dim xBACK As String = ""
-    Dim Command As String = ""
 
     ERM = ""
 
@@ -345,7 +343,6 @@ Public Class CALLANOBackUP
 
   Private Sub BtnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSend.Click
     Dim FD As DBBackUP_F
-    Dim wBC As Back.BrowseFolder = New Back.BrowseFolder
     Dim wTEX As TextBox
     Dim wFD As String = ""
     Dim xBC As Integer = 0

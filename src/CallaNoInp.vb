@@ -9,7 +9,6 @@ Module CallaNoInp
         Dim Myreader As OleDbDataReader
         Dim Ssql As String
         Dim Sts As Integer
-        Dim WSTS As String = ""
         Call FormSrv.Access_JetSET(MDBDBA)
         ' Returns 0 with DA filled when the row exists, 1 when it is not found or 店NO is 0 (no
         ' database access then), and -1 on a database error.
@@ -72,7 +71,6 @@ Module CallaNoInp
         Dim Myreader As OleDbDataReader
         Dim Ssql As String
         Dim Sts As Integer
-        Dim WSTS As String = ""
         Call FormSrv.Access_JetSET(MDBDBA)
         ' Returns 0 with DA filled when the row exists, 1 when it is not found or 従業員NO is 0, and
         ' -1 on a database error.
@@ -139,7 +137,6 @@ Module CallaNoInp
         Dim Myreader As OleDbDataReader
         Dim Ssql As String
         Dim Sts As Integer
-        Dim WSTS As String = ""
         Call FormSrv.Access_JetSET(MDBDBA)
         ' Unlike 店 and 従業員 there is no key check, so the query always runs. Returns 0 with DA
         ' filled when found, 1 when not found, -1 on a database error.
@@ -193,7 +190,6 @@ Module CallaNoInp
         Dim xx As Integer
         Dim Ssql As String
         Dim Sts As Integer
-        Dim WSTS As String = ""
         ' No key check: 登録番号 is queried as given. Returns 0 with DA filled when found, 1 when not,
         ' -1 on error.
         Sts = 0
@@ -245,7 +241,6 @@ Module CallaNoInp
         Dim xx As Integer
         Dim Ssql As String
         Dim Sts As Integer
-        Dim WSTS As String = ""
         ' No key check: 登録番号 is queried as given. Returns 0 with DA filled when found, 1 when not,
         ' -1 on error.
         Sts = 0
@@ -294,7 +289,6 @@ Module CallaNoInp
         Dim Myreader As OleDbDataReader
         Dim Ssql As String
         Dim Sts As Integer
-        Dim WSTS As String = ""
         Call FormSrv.Access_JetSET(MDBDBA)
         Call CallaNoClear.和暦_Clear(DA)
         ' Fills WG with era names in 年号NO order, so an item's index follows that order, not the
@@ -353,7 +347,6 @@ Module CallaNoInp
         Dim Myreader As OleDbDataReader
         Dim Ssql As String
         Dim Sts As Integer
-        Dim WSTS As String = ""
         Call FormSrv.Access_JetSET(MDBDBA)
         Call CallaNoClear.和暦_Clear(DAB)
         ' Returns 0 when the 年号NO row exists, 1 when not, -1 on error.
@@ -410,7 +403,6 @@ Module CallaNoInp
         Dim im As Integer
         Dim id As Integer
         Dim NGNO As Integer
-        Dim reti As Integer
         Dim Sts As Integer
         Call FormSrv.Access_JetSET(MDBDBA)
         Call CallaNoClear.和暦_Clear(DAB)
@@ -538,7 +530,6 @@ Module CallaNoInp
         Dim cmd As OleDbCommand
         Dim Myconnection As OleDbConnection
         Dim Myreader As OleDbDataReader
-        Dim Ssql As String
         Dim yy As Integer
         Dim mm As Integer
         Dim dd As Integer

@@ -148,13 +148,8 @@ Module CallaNoIns
         ' This method opens its own connection instead of calling FormSrv.OLEexSQL. A failure is
         ' shown in a message box here and also returned through DA.ER_String.
         Dim CN As OleDb.OleDbConnection
-        Dim DA2 As OleDb.OleDbDataAdapter
         Dim DA2b As OleDb.OleDbCommand
-        Dim DB As DataSet
         Dim SQLSTR As String
-        Dim i, k As Integer
-        Dim WTBL As String
-        Dim RSTR As String
         Dim TblName As String
         Dim KOBJ As FormSrv.MDBDB_F
 
@@ -251,11 +246,9 @@ Module CallaNoIns
     '--------------------------------------------------------------------------------
     Public Function 明細_GINS(ByRef DA As 明細_F) As Integer
         Dim CN As OleDb.OleDbConnection
-        Dim DA2 As OleDb.OleDbDataAdapter
         Dim DA2b As OleDb.OleDbCommand
-        Dim DB As DataSet
         Dim SQLSTR As String
-        Dim i, j, k As Integer
+        Dim i As Integer
         Dim WTBL As String
         Dim RSTR As String
         Dim FMDCK As Long

@@ -37,11 +37,7 @@ Module CallaNoUPD
         Dim sSQL, TBLNAME As String
         Dim MyOleDbCon As System.Data.OleDb.OleDbConnection
         Dim MyOleDBcmd As System.Data.OleDb.OleDbCommand
-        Dim Myreader As System.Data.OleDb.OleDbDataReader
         Dim Err_FLG As Integer
-        Dim TBLID As Integer
-        Dim pErr As String = ""
-        Dim sNo As String
         Dim ii As Integer
 
         TBLNAME = "和暦マスタ"
@@ -116,15 +112,10 @@ Module CallaNoUPD
     ''' </summary>
     Function 明細_GUPD(ByRef DA As 明細_F, ByVal pSno As Integer) As Integer
         Dim db As MDBDB_F
-        Dim sSQL, TBLNAME, PJfile, sNo, sName As String
+        Dim TBLNAME, sNo, sName As String
         Dim MyOleDbCon As System.Data.OleDb.OleDbConnection
         Dim MyOleDBcmd As System.Data.OleDb.OleDbCommand
-        Dim Myreader As System.Data.OleDb.OleDbDataReader
-        Dim ER_String As String = ""
         Dim Err_FLG As Integer
-        Dim TBLID As Integer
-        Dim pErr As String = ""
-        Dim TEMBfr As String = ""
         Dim UPDBfr As String = ""
         Dim ii As Integer
 
@@ -236,14 +227,10 @@ Module CallaNoUPD
     ''' </summary>
     Function 従業員_GUPD(ByRef DA As 従業員_F) As Integer
         Dim db As MDBDB_F
-        Dim sSQL, TBLNAME, PJfile As String
+        Dim sSQL, TBLNAME As String
         Dim MyOleDbCon As System.Data.OleDb.OleDbConnection
         Dim MyOleDBcmd As System.Data.OleDb.OleDbCommand
-        Dim Myreader As System.Data.OleDb.OleDbDataReader
-        Dim ER_String As String = ""
         Dim Err_FLG As Integer
-        Dim TBLID As Integer
-        Dim pErr As String = ""
 
         TBLNAME = "従業員マスタ"
         Err_FLG = 0

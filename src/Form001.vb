@@ -203,7 +203,6 @@ Public Class Form001
     Private Function Data_DEL(ByRef DA As CallaNoType.明細_F) As Integer
         ' 各項目初期化 
         Dim BC As CallaNoType.明細_F
-        Dim NULLDATE As String = ""
         Dim ErCode, Sno, Len_Cnt, RecvCount As Integer
         ' 初期処理
         ErCode = 0
@@ -229,7 +228,6 @@ Public Class Form001
     ''' </summary>
     Private Function Data_Act(ByRef DA As CallaNoType.明細_F) As Integer
         Dim BC As CallaNoType.明細_F
-        Dim NULLDATE As String = ""
         Dim RecvCount, ErCode, Sno, Len_Cnt As Integer
         ' 初期処理
         RecvCount = 0
@@ -360,20 +358,16 @@ Public Class Form001
         Dim SyuKの As CallaNoType.従業員_F  ' 従業員マスタ 
         Dim ErCode, Len_Cnt, Sno, LNo, DNo, DayCnt, c_RecvCount As Integer
         Dim CMDB_Selstr, CMDB_From As String
-        Dim sAdp As OleDbDataAdapter
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
         Dim sDR As OleDbDataReader
         Dim Stime As Date = "00:00:00"
-        Dim bk_Form As Form = Nothing
 
         ' 初期処理
         Len_Cnt = 0
         Sno = 0
         Dim Lno_i As Integer = 0
         Dim LRecvCount As Integer = 0
-        Dim HeadCount As Integer = 0
-        Dim TyoStr As String
         ErCode = 0
         LNo = 0
         DNo = 0
@@ -561,14 +555,11 @@ Public Class Form001
     ''' </summary>
     Private Function 店_Input(ByRef DA As CallaNoType.店_F) As Integer
         Dim OLDB As FormSrv.MDBDB_F
-        Dim ErCode, Len_Cnt, Sno, LRecvCount, LHeadCount, i As Integer
-        Dim cmdText As String
+        Dim ErCode, Len_Cnt, Sno As Integer
         Dim CMDB_Selstr, CMDB_From As String
-        Dim sAdp As OleDbDataAdapter
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
         Dim sDR As OleDbDataReader
-        Dim bk_Form As Form = Nothing
         Dim CGDA As CallaNoType.店_F                ' GRID表用構造体
         Dim TyoStr As String
 
@@ -663,14 +654,11 @@ Public Class Form001
         ' 構造体宣言
         Dim CGDA As CallaNoType.従業員_F           ' GRID表用構造体
         Dim OLDB As FormSrv.MDBDB_F             ' DBアクセス
-        Dim Len_Cnt, Sno, LRecvCount, ErCode As Integer
-        Dim cmdText As String
+        Dim Len_Cnt, Sno, ErCode As Integer
         Dim CMDB_Selstr, CMDB_From As String
-        Dim sAdp As OleDbDataAdapter
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
         Dim sDR As OleDbDataReader
-        Dim bk_Form As Form = Nothing
         Dim TyoStr As String
         Dim HeadCount As Integer = 0
         ' 初期処理
@@ -842,26 +830,10 @@ Public Class Form001
 
         Dim Stime As Date = "00:00"
         Dim buf As String
-        Dim bk_Form As Form = Nothing
 
         ' 初期処理
         Dim CHKCol As Integer = 2
-        Dim Look_Cnt As Integer = 0
-        Dim Sno As Integer = 0
-        Dim LNo As Integer = 0
-        Dim Len_Cnt As Integer = 0
-        Dim chk_Len As Integer = 0
-        Dim Mcode As String = ""
-        Dim Ler_S As String
-        Dim ER_Status As Integer = 0
-        Dim Mise_Work As String = ""
-        Dim MIse_Work_1 As Integer = 0
-        Dim LRecvCount As Integer = 0
-        Dim QRecvCount As Integer = 0
-        Dim HeadCount As Integer = 0
-        Dim MenFlg As Integer = 0
-        Dim wcolor As String = ""
-        Dim ErCode, LErCode, LYear As Integer
+        Dim ErCode, LErCode As Integer
         Dim LL As Single = 0
         ' 初期処理
         ErCode = 0
@@ -1332,10 +1304,8 @@ Public Class Form001
     ''' </summary>
     Private Function 店_Aditm() As Integer
         Dim OLDB As FormSrv.MDBDB_F
-        Dim ErCode, cmdLeng, RecvCount, Len_Cnt As Integer
-        Dim cmdText As String
+        Dim ErCode, Len_Cnt As Integer
         Dim CMDB_Selstr, CMDB_From As String
-        Dim sAdp As OleDbDataAdapter
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
         Dim sDR As OleDbDataReader
@@ -1429,9 +1399,7 @@ Public Class Form001
         Dim CGDA As CallaNoType.従業員_F           ' GRID表用構造体
         Dim OLDB As FormSrv.MDBDB_F             ' DBアクセス
         Dim Len_Cnt, ErCode As Integer
-        Dim cmdText As String
         Dim CMDB_Selstr, CMDB_From As String
-        Dim sAdp As OleDbDataAdapter
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
         Dim sDR As OleDbDataReader
@@ -1609,20 +1577,10 @@ Public Class Form001
         ' always, and break as well when Kyu_chk is unchecked. The hidden colour column is
         ' read-only too.
         Dim c As Integer
-        Dim zcolumn As Integer
         Dim kei As Integer
         Dim Sno As Integer
-        Dim dvb As Integer = 0
-        Dim dvl As Integer = 0
-        Dim dvill As Integer = 0
-        Dim dvi2 As Integer = 1
-        Dim dr As Integer = 2
-        Dim LTitleName As String
-        Dim fld As String
-        Dim fldLen As Integer
         Dim ckbox As CheckBox
         Dim CHCHK As Integer = 2
-        Dim CHKLEN As Integer = 0
         ckbox = Kyu_chk
         If ckbox.Checked = False Then
             CHCHK = 3
@@ -1864,7 +1822,6 @@ Public Class Form001
         '----------------
         ' Text CONTROL 関連
         '----------------
-        Dim Sno As Integer = 0
         With ActTuki
             .TabStop = mode
         End With
@@ -2137,13 +2094,11 @@ Public Class Form001
 
         '4. Clickイベントハンドラ
         ' 処理：
-        Dim Sno, P_Moode, Hno, RecvCount As Integer
+        Dim Sno, P_Moode, RecvCount As Integer
         Dim SJyu As CallaNoType.従業員_F       ' 従業員マスタ
-        Dim SMise As CallaNoType.店_F             ' 店マスタ
         Dim SumArr As CallaNoType.明細_F       ' Work変数
         ' 初期処理
         Dim HENSUU As Integer = 0
-        Dim TyoStr As String
         Dim CHKCol As Integer = 2
         P_Moode = 2
         RecvCount = 0
@@ -2342,13 +2297,11 @@ Public Class Form001
 
         '4. Clickイベントハンドラ
         ' 処理：
-        Dim Sno, P_Moode, Hno, RecvCount As Integer
+        Dim Sno As Integer
         Dim SMise As CallaNoType.店_F             ' 管理店
         Dim SJyu As CallaNoType.従業員_F       ' 従業員マスタ
         ' 初期処理
         Dim HENSUU As Integer = 0
-        Dim SETSTR As String
-        Dim TyoStr As String
         If setting(0) = 0 Then
             Exit Sub
         End If
@@ -2488,16 +2441,11 @@ Public Class Form001
     ''' is checked.
     ''' </summary>
     Private Sub meidat_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles meidat.CellEndEdit
-        Dim RecvCount, DayCnt As Integer
+        Dim RecvCount As Integer
         Dim SumArr As CallaNoType.明細_F       ' Work変数
 
-        Dim ykey As Boolean
         ' 初期処理
-        Dim zcheck As Integer = 0
-        Dim MSTDA As CallaNoType.明細_F
         Dim Len_Cnt As Integer
-        Dim Stime As Date
-        Dim buf As String
         ' 初期処理
 
         RecvCount = 0
@@ -2510,7 +2458,6 @@ Public Class Form001
         End If
 
         Dim CHCHK As Integer = 2
-        Dim CHKLEN As Integer = 0
 
         ' INPUT CHK
         Dim ADSyo As Integer = 0
@@ -2679,7 +2626,7 @@ ENDPOINT:
     ''' </summary>
     Private Sub Tcode_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles Tcode.PreviewKeyDown
         ' 従業員
-        Dim RecvCount, ErCode, Sno, P_Moode, Hno As Integer
+        Dim RecvCount, ErCode, Sno, P_Moode As Integer
         Dim SJyu As CallaNoType.従業員_F       ' Work変数
         Dim SumArr As CallaNoType.明細_F       ' Work変数
         Dim CHKCol As Integer = 2
@@ -2914,7 +2861,6 @@ ENDPOINT:
         Dim SumArr As CallaNoType.明細_F       ' Work変数
         Dim buf As String = ""
         Dim RecvCount As Integer = 0
-        Dim ErCode As Integer = 0
 
         CallaNoClear.明細_Clear(SumArr, 0)
 
@@ -2966,7 +2912,6 @@ ENDPOINT:
     ''' This recalculates on demand, whether or not Keisan_Chk is checked.
     ''' </summary>
     Private Sub KeisanButton_Click(sender As Object, e As EventArgs) Handles KeisanButton.Click
-        Dim RecvCount As Integer = 0
         Dim ErCode As Integer = 0
         Dim SumArr As CallaNoType.明細_F       ' Work変数
         ' 処理：   + 入力退避

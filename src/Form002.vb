@@ -62,7 +62,6 @@ Public Class Form002
         Dim Cm As OleDb.OleDbCommand
         Dim Dr As OleDb.OleDbDataReader
         Dim cntstr As String
-        Dim hit = 0
 
         店_Input = 0
         Call FormSrv.Access_JetSET(MDB_DBM)
@@ -208,7 +207,6 @@ Public Class Form002
     ''' </summary>
     Private Function Data_Act(ByRef DA As 明細_F) As Integer
         Dim WF As New 明細_F
-        Dim KeyStr = ""
         Dim R As Integer
         Dim i As Integer
 
@@ -254,12 +252,8 @@ Public Class Form002
     ''' failure it shows a message, focuses that field and returns 1; otherwise it returns 0.
     ''' </summary>
     Private Function Inp_MChk(ByRef DA As 明細_F) As Integer
-        Dim pb_Kbn As String = ""
-        Dim pb_Date As String = ""
-        Dim Mask_String As String = ""
         Dim Ichi As Integer = 0
         Dim iKbn As Integer = 0
-        Dim iDate As Integer = 0
         Dim iYy As Integer = 0
 
         Inp_MChk = 0
@@ -335,12 +329,10 @@ Public Class Form002
     ''' Rebuilds all nine columns and removes every row. Only column 7 (手当金額) is left editable.
     ''' </summary>
     Private Sub Grid_Set()
-        Dim maxRow As Integer = 0       'row数
         Dim maxCol As Integer = 0       'col数
         Dim dataColumn(0 To 0) As DataGridViewTextBoxColumn
         Dim i As Integer
         Dim ColI As Integer = 0
-        Dim start As Integer = 0
 
         Call Grid_Clear()       ''グリッド部の処理
         ' 8 is the last index, so the grid has nine columns, 0 to 8.
@@ -513,7 +505,6 @@ Public Class Form002
         Dim Dr As OleDb.OleDbDataReader
         Dim cntstr As String
         Dim hit As Integer = 0
-        Dim Ok As Integer = 0
 
         明細_Disp = 0
         hit = 0
@@ -582,8 +573,6 @@ Public Class Form002
     ''' </summary>
     Private Function File_Open() As Integer
         Dim pb_Data As String = ""
-        Dim pb_file As String = ""
-        Dim Mask_String As String = ""
         Dim Ichi As Integer = 0
         Dim iList As Integer = 0
 
@@ -669,9 +658,7 @@ Public Class Form002
         Dim R As Integer = 0
         Dim Sec As Integer = 0
         Dim WF As New 明細_F
-        Dim KeyStr = ""
         Dim Ichi As Integer = 0
-        Dim ErrStr As String = ""
 
         '登録
         Call CallaNoClear.明細_Clear(WF, 0)
@@ -915,8 +902,6 @@ Public Class Form002
     ''' </summary>
     Private Sub meidat_CellEndEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles meidat.CellEndEdit
         Dim WDA As New 明細_F
-        Dim X As Integer = 0
-        Dim ErMsg As String = ""
 
         Call CallaNoClear.明細_Clear(WDA, 0)
         ' Reset the error text when the value has been changed in cell.

@@ -458,7 +458,6 @@ Public Class Form003
     '***************************************************************
     Private Function Data_Act(ByRef DA As 明細_F) As Integer
         Dim WK明細 As 明細_F
-        Dim Key As String = ""
         Dim IX As Integer
 
         Data_Act = 0
@@ -858,9 +857,7 @@ Public Class Form003
         Dim WM給与 As 給与_F
         Dim DB As MDBDB_F
         Dim WMst As String = ""
-        Dim iLine As Integer = 0
         Dim wkTotal As Long = 0
-        Dim IX As Integer = 0
         Dim ResEndS As 金種_F
 
         明細_Disp = 0
@@ -991,7 +988,6 @@ Public Class Form003
         Dim WM給与 As 給与_F
         Dim DB As MDBDB_F
         Dim WMst As String = ""
-        Dim iLine As Integer = 0
         Dim wkTotal As Long = 0
         Dim IX As Integer = 0
         Dim ResEndS As 金種_F
@@ -1157,7 +1153,6 @@ Public Class Form003
     Private Function File_Open() As Integer
         Dim IX As Integer = 0
         Dim SqlSt As String = ""
-        Dim PrintNo As String = ""
 
         File_Open = 0
 
@@ -1192,7 +1187,6 @@ Public Class Form003
     Private Function File_POpen() As Integer
         Dim IX As Integer = 0
         Dim SqlSt As String = ""
-        Dim PrintNo As String = ""
 
         File_POpen = 0
 
@@ -1579,7 +1573,6 @@ Public Class Form003
     Private Sub meidat_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles meidat.CellContentClick
         Dim WorkData As 明細_F
         Dim WK_KEY As Integer = 0
-        Dim Key As String = ""
 
         If Inp_MChk(WorkData) <> 0 Then
             Exit Sub

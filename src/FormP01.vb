@@ -385,8 +385,6 @@ Public Class FormP01
         Dim intWK1 As Integer
         Dim stPass As String = ""
         Dim stFName As String = ""
-        Dim intLen As Integer = 0
-        Dim intRecCnt As Integer = 0
         Dim rtn As Integer = 0
 
         stPass = ""
@@ -508,7 +506,6 @@ Public Class FormP01
     Private Sub Mise_LIst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mise_LIst.Click
         Dim stListWk() As String
         Dim rtn As Integer = 0
-        Dim TnoWk As String = ""
         Dim DA As New 店_F
         Dim JR As New 従業員_F
         Dim INTMAX As Integer

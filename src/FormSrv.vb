@@ -70,7 +70,6 @@ Module FormSrv
     '
     Public Function 和暦基本_Set() As Integer
         Dim buf As CallaNoType.和暦_F
-        Dim ER_String As String = ""
         Dim LC As Integer = 0
         Dim wagengono As Integer = 0
         Dim wstart As Date
@@ -223,7 +222,6 @@ Err_CHK:
         ' Same as Table_JChk, but checks the work database 給与一時.mdb.
         Dim DA As FormSrv.MDBDB_F
         Dim DBPATH As String
-        Dim PW As String
         Dim Command As System.Data.OleDb.OleDbCommand
         Dim MyConnection As System.Data.OleDb.OleDbConnection
         Dim ORDReader As System.Data.OleDb.OleDbDataReader
@@ -284,7 +282,6 @@ Err_CHK:
         ' Checks a table in the main database 給与管理.mdb.
         Dim DA As FormSrv.MDBDB_F
         Dim DBPATH As String
-        Dim PW As String
         Dim Command As System.Data.OleDb.OleDbCommand
         Dim MyConnection As System.Data.OleDb.OleDbConnection
         Dim ORDReader As System.Data.OleDb.OleDbDataReader
@@ -382,7 +379,6 @@ Err_CHK:
         Dim LC As Integer
         Dim LD As Integer
         Dim LE As Integer
-        Dim LR As Integer
         Dim ER_String As String
         Dim DirName1 As String
         Dim DirName2 As String
@@ -569,7 +565,6 @@ Err_CHK:
         'Command 
         Dim Command As System.Data.OleDb.OleDbCommand
         Dim MyConnection As System.Data.OleDb.OleDbConnection
-        Dim DAORecordset As String
         Dim DA As MDBDB_F
         Dim LC As Integer = 0
 
@@ -605,7 +600,6 @@ Err_CHK:
         'Command 
         Dim Command As System.Data.OleDb.OleDbCommand
         Dim MyConnection As System.Data.OleDb.OleDbConnection
-        Dim DAORecordset As String
         Dim DA As MDBDB_F
         Dim LC As Integer = 0
 

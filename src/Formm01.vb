@@ -388,9 +388,7 @@ Public Class Formm01
         '    変数  ：店_F         DA      : テーブル構造配列体　※
         '            Integer      actno   : 処理区分 ※1..Update
         '                             　　　　　　　 ※2..Delete
-        Dim Token As String = ""
         Dim Err_Modify As Integer = 0
-        Dim Acc_Modify As Integer = 1
         Dim DB_店 As CallaNoType.店_F
         Dim wDA As CallaNoType.店_F
 
@@ -743,7 +741,6 @@ Public Class Formm01
         Dim DA As CallaNoType.店_F
 
         Dim Err_Modify As Integer = 0
-        Dim Key_code As String = ""
         Dim setelect As Integer
 
         '選択行数を取得
@@ -1005,7 +1002,6 @@ Public Class Formm01
     Private Sub TSthi_PreviewKeyDown(ByVal sender As Object, _
                          ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles TSthi.PreviewKeyDown
         Dim ctl As TextBox
-        Dim Err_Modify As Integer = 0
         EnKey_Chk = 0
         If e.KeyData = Keys.Enter Or e.KeyData = Keys.Tab Then
             ctl = TSthi

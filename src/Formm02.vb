@@ -648,7 +648,6 @@ Public Class Formm02
     Private Function Data_Act(ByRef DA As 従業員_F, ByVal actno As Integer) As Integer
         Dim chk As Integer = 0
         Dim iRtn As Integer = 0
-        Dim msg As String = ""
         Dim WDA As 従業員_F
         Dim TDA As 従業員_F
         iRtn = 0

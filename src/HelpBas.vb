@@ -19,7 +19,6 @@ Module HelpBas
         Dim procList As Process() = System.Diagnostics.Process.GetProcesses()
 
         Dim proc As Process
-        Dim pr As Integer
         For Each proc In procList
 
             System.Console.WriteLine("ID: {0}/プロセス名: {1}", proc.Id, proc.ProcessName)
@@ -47,7 +46,6 @@ Module HelpBas
         Dim FNAME As String
         Dim DIRN As String
         Dim PNAME As String
-        Dim PNAMS As String
         Dim LC As Integer = 0
 
         strProcessName = ""
@@ -100,8 +98,6 @@ Module HelpBas
         Dim FNAME As String
         Dim DIRN As String
         Dim PNAME As String
-        Dim PNAMS As String
-        Dim LC As Integer = 0
 
         strProcessName = ""
         FNAME = "CRRedist2008_x86.msi"

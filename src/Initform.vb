@@ -58,7 +58,6 @@ Public Class Initform
     End Sub
 
     Private Sub Initform_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Ret As Integer = 0
 
         Activestate = 0
 

@@ -4,7 +4,6 @@ Module Jikan_Bas
     ''' count as minutes only.
     ''' </summary>
     Public Sub 就業_ADD(ByRef DA As 明細_F, ByVal 就業Sng As Single)
-        Dim DefMin As Integer = 0
 
         Dim DefHouS As String
         Dim DefMinS As String
@@ -34,7 +33,6 @@ Module Jikan_Bas
     End Sub
 
     Public Sub 残業_ADD(ByRef DA As 明細_F, ByVal 残業Sng As Single)
-        Dim DefMin As Integer = 0
 
         Dim DefHouS As String
         Dim DefMinS As String

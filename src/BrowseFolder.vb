@@ -1,4 +1,0 @@
-Namespace Back
-    Public Class BrowseFolder
-    End Class
-End Namespace
