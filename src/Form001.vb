@@ -355,7 +355,7 @@ Public Class Form001
         ' DBアクセス 構造体
         Dim OLDB As FormSrv.MDBDB_F      ' DBアクセス
         Dim BC As CallaNoType.明細_F        ' 明細マスタ
-        Dim SyuKの As CallaNoType.従業員_F  ' 従業員マスタ 
+        Dim SJyu As CallaNoType.従業員_F  ' 従業員マスタ 
         Dim ErCode, Len_Cnt, Sno, LNo, DNo, DayCnt, c_RecvCount As Integer
         Dim CMDB_Selstr, CMDB_From As String
         Dim sCmd As OleDbCommand
@@ -428,19 +428,19 @@ Public Class Form001
                     ' 初期 0(クリア) 
                     '-----------
                     Call 明細_Copy(BC, sDR)
-                    SyuKの.休憩FLG = 0
-                    SyuKの.休憩時間 = Stime
+                    SJyu.休憩FLG = 0
+                    SJyu.休憩時間 = Stime
                     If IsDBNull(sDR.Item("休憩FLG")) = False Then
-                        SyuKの.休憩FLG = sDR.Item("休憩FLG")
+                        SJyu.休憩FLG = sDR.Item("休憩FLG")
                     End If
                     If IsDBNull(sDR.Item("休憩時間")) = False Then
-                        SyuKの.休憩時間 = Format(sDR.Item("休憩時間"), "HH:mm")
+                        SJyu.休憩時間 = Format(sDR.Item("休憩時間"), "HH:mm")
                     End If
                     ' When the employee has breaks on and the stored break time is 00:00, the
                     ' employee's default break time is shown instead.
-                    If SyuKの.休憩FLG <> 0 Then
+                    If SJyu.休憩FLG <> 0 Then
                         If Format(BC.休憩時間, "HHmm") = "0000" Then
-                            BC.休憩時間 = SyuKの.休憩時間
+                            BC.休憩時間 = SJyu.休憩時間
                         End If
                     End If
                     ' 0 - OK

@@ -228,7 +228,7 @@ Module LibMain
     '*******************************************
     Public Function 開始末日_Get(ByVal W年月 As String, ByVal Shime As String, ByRef eDate As DateTime, ByRef state As Integer) As DateTime
         Dim sDate As DateTime
-        Dim nen, ナ月, nissu As Integer
+        Dim nen, tuki, nissu As Integer
 
         ' Expects W年月 as yyyyMM and Shime as produced by Shime_Input. The period ends on the
         ' closing day of that month and starts the day after the previous closing day, e.g. 202403
@@ -236,7 +236,7 @@ Module LibMain
         sDate = "00:00:00"
 
         nissu = 0
-        ナ月 = 0
+        tuki = 0
         nen = 0
 
 
@@ -244,7 +244,7 @@ Module LibMain
         state = 0
 
         nen = VB.Val(VB.Left((Trim(W年月)), 4))
-        ナ月 = VB.Val(VB.Mid(Trim(W年月), 5, 2))
+        tuki = VB.Val(VB.Mid(Trim(W年月), 5, 2))
 
 
         ' With 末 the end is DateSerial(year, month + 1, 0), the last day of the month, e.g. 202402
@@ -252,21 +252,21 @@ Module LibMain
         ' back below and nissu is 1.
         If Trim(Shime) = "末" Then
             nen = VB.Val(VB.Left((Trim(W年月)), 4))
-            ナ月 = VB.Val(VB.Mid(Trim(W年月), 5, 2)) + 1
+            tuki = VB.Val(VB.Mid(Trim(W年月), 5, 2)) + 1
             nissu = 0
 
 
-            eDate = Format(DateSerial(nen, ナ月, nissu), "yyyy/MM/dd")
+            eDate = Format(DateSerial(nen, tuki, nissu), "yyyy/MM/dd")
 
 
             nissu = 1
         Else
 
             nen = VB.Val(VB.Left((Trim(W年月)), 4))
-            ナ月 = VB.Val(VB.Mid(Trim(W年月), 5, 2))
+            tuki = VB.Val(VB.Mid(Trim(W年月), 5, 2))
             nissu = VB.Val(Shime)
 
-            eDate = Format(DateSerial(nen, ナ月, nissu), "yyyy/MM/dd")
+            eDate = Format(DateSerial(nen, tuki, nissu), "yyyy/MM/dd")
 
         End If
 
@@ -274,8 +274,8 @@ Module LibMain
         If VB.IsNumeric(Shime) Then
             nissu = VB.Val(Shime) + 1
         End If
-        ナ月 = ナ月 - 1
-        sDate = Format(DateSerial(nen, ナ月, nissu), "yyyy/MM/dd")
+        tuki = tuki - 1
+        sDate = Format(DateSerial(nen, tuki, nissu), "yyyy/MM/dd")
 
 
         ' state 1 flags a start year below 1950, as from blank or short W年月. The dates are still
@@ -290,23 +290,23 @@ Module LibMain
     '*  年月西暦　（切捨日終了日出力）         *
     '*******************************************
     Public Function 年月_Get(ByVal W年月 As String, ByRef state As Integer) As DateTime
-        Dim バックナンバー As DateTime
-        Dim nen, ナ月, nissu As Integer
-        バックナンバー = "00:00:00"
+        Dim sDate As DateTime
+        Dim nen, tuki, nissu As Integer
+        sDate = "00:00:00"
         nissu = 0
-        ナ月 = 0
+        tuki = 0
         nen = 0
         state = 0
         nen = VB.Val(VB.Left((Trim(W年月)), 4))
-        ナ月 = VB.Val(VB.Mid(Trim(W年月), 5, 2))
+        tuki = VB.Val(VB.Mid(Trim(W年月), 5, 2))
         nissu = 1
 
-        バックナンバー = Format(DateSerial(nen, ナ月, nissu), "yyyy/MM/dd")
+        sDate = Format(DateSerial(nen, tuki, nissu), "yyyy/MM/dd")
         ' Returns the 1st of the yyyyMM month, with state 1 when the year is below 1950.
-        If VB.Val(Format(バックナンバー, "yyyy")) < 1950 Then
+        If VB.Val(Format(sDate, "yyyy")) < 1950 Then
             state = 1
         End If
-        年月_Get = バックナンバー
+        年月_Get = sDate
 
     End Function
     '*******************************************
