@@ -605,12 +605,11 @@ Public Class Form003
         ' The shown 支給金額 is always the sum of the three amounts, for example 100,000 + 15,000 +
         ' 5,000 = 120,000.
         DA.支給金額 = DA.定時金額 + DA.残業金額 + DA.手当金額
-        Dim True1 As Boolean = True
         With meidat
             ' Values follow the column order set in Grid_Set. New rows start ticked, so every
             ' employee prints unless unticked. Hours and minutes are joined with ":".
             .Rows.Add(
-                    True1,
+                    True,
                     skanma(DA.従業員NO, 3, 0),
                     Trim(DA.従業員名),
                     skanma(DA.定時時, 3, 0) & ":" & skanma(DA.定時分, 2, 0),

@@ -23,7 +23,7 @@ Module Report
 		cryRpt = New CrystalDecisions.CrystalReports.Engine.ReportDocument
 		
 		'レポートのフルパスを取得
-		file_spec = UCase(G_PATH & "\Kyuyo\RPT") & RptName
+		file_spec = UCase(G_PATH & reportDirectry) & RptName
 		
 		FormSrv.Access_JetSET(MDBDB)
 		Try
