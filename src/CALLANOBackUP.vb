@@ -47,12 +47,10 @@ Public Class CALLANOBackUP
 
     Dim Status As Integer
     Dim xBACK As String = ""
-    Dim Command As String = ""
 
     Call Access_JetSET(wDS)
 
     xBACK = ""
-    Command = ""
 
     Status = 0
     For ix As Integer = 0 To 1

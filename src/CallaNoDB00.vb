@@ -14,9 +14,8 @@ Module CallaNoDB00
     Public Function KyuBack_OPen(ByVal TblName As String, ByVal act As Integer) As Integer
         Dim Fsel, tblname1, st As String
         st = "" : tblname1 = "" : Fsel = ""
-        Dim W_Int As Integer
         Dim lrecCNT As Long : lrecCNT = 0
-        W_Int = 0 : KyuBack_OPen = 0
+        KyuBack_OPen = 0
 
         If Len(Trim(TblName)) > 0 Then
             tblname1 = TblName
@@ -67,9 +66,8 @@ Module CallaNoDB00
     Public Function Enchk_OPen(ByVal TblName As String, ByVal act As Integer) As Integer
         Dim Fsel, tblname1, st As String
         st = "" : tblname1 = "" : Fsel = ""
-        Dim W_Int As Integer
         Dim lrecCNT As Long : lrecCNT = 0
-        W_Int = 0 : Enchk_OPen = 0
+        Enchk_OPen = 0
 
         If Len(Trim(TblName)) > 0 Then
             tblname1 = TblName
@@ -120,7 +118,6 @@ Module CallaNoDB00
         Dim I As Integer : I = 0
 
 
-        Dim retn As Integer : retn = 0
 
         FormSrv.Access_JetSET(PDAT)
         KyuH001_MaxNo = 0
@@ -161,7 +158,6 @@ Module CallaNoDB00
             If dr IsNot Nothing Then dr.Close()
             If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
-            retn = -1
             PDAT.ER_String = excText.Message
             If InStr(PDAT.ER_String, "見つかりません") <> 0 Then
                 I = -99
@@ -180,9 +176,8 @@ Module CallaNoDB00
     Public Function KyuH001_Open(ByVal TblName As String, ByVal act As Integer) As Integer
         Dim Fsel, tblname1, st As String
         st = "" : tblname1 = "" : Fsel = ""
-        Dim W_Int As Integer
         Dim lrecCNT As Long : lrecCNT = 0
-        W_Int = 0 : KyuH001_Open = 0
+        KyuH001_Open = 0
 
         If Len(Trim(TblName)) > 0 Then
             tblname1 = TblName
@@ -232,9 +227,8 @@ Module CallaNoDB00
         Dim i As Integer
         Dim Fsel, tblname1, st, st1, case1 As String
         st = "" : tblname1 = "" : Fsel = "" : st1 = "" : case1 = ""
-        Dim W_Int As Integer
         Dim lrecCNT As Long : lrecCNT = 0
-        W_Int = 0 : KyuD001_Open = 0
+        KyuD001_Open = 0
 
         If Len(Trim(TblName)) > 0 Then
             tblname1 = TblName
@@ -417,7 +411,6 @@ Module CallaNoDB00
         Dim dr As OleDbDataReader
         Dim tblname1, st As String
         Dim I As Integer : I = 0
-        Dim retn As Integer : retn = 0
 
         FormSrv.Access_JetSET(PDAT)
         KyuH002_MaxNo = 0
@@ -460,7 +453,6 @@ Module CallaNoDB00
             If dr IsNot Nothing Then dr.Close()
             If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
-            retn = -1
             PDAT.ER_String = excText.Message
             ' A missing table, or any other error, gives Para - 99, the same rule as KyuH001_MaxNo.
             If InStr(PDAT.ER_String, "見つかりません") <> 0 Then
@@ -483,7 +475,6 @@ Module CallaNoDB00
         Dim dr As OleDbDataReader
         Dim tblname1, st As String
         Dim I As Integer : I = 0
-        Dim retn As Integer : retn = 0
 
         FormSrv.Access_JetSET(PDAT)
         ' The count starts at -1, so both a missing table and any other error return -1. A
@@ -524,7 +515,6 @@ Module CallaNoDB00
             If dr IsNot Nothing Then dr.Close()
             If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
-            retn = -1
             PDAT.ER_String = excText.Message
             If InStr(PDAT.ER_String, "見つかりません") <> 0 Then
                 KyuH002_Max = -1
@@ -563,9 +553,8 @@ Module CallaNoDB00
     Public Function KyuH002_Open(ByVal TblName As String, ByVal act As Integer) As Integer
         Dim Fsel, tblname1, st As String
         st = "" : tblname1 = "" : Fsel = ""
-        Dim W_Int As Integer
         Dim lrecCNT As Long : lrecCNT = 0
-        W_Int = 0 : KyuH002_Open = 0
+        KyuH002_Open = 0
 
         If Len(Trim(TblName)) > 0 Then
             tblname1 = TblName
@@ -643,7 +632,6 @@ Module CallaNoDB00
         Dim wcn As OleDbConnection
         Dim dr As OleDbDataReader
 
-        Dim retn As Integer : retn = 1
 
         FormSrv.Access_JetSET(PDAT)
         和暦_MaxNO = 0
@@ -662,7 +650,6 @@ Module CallaNoDB00
             dr = cm.ExecuteReader()
 
             If dr.Read() Then
-                retn = 0
                 ' A NULL maximum on an empty table leaves 0, so the first 年号NO handed out equals
                 ' Para.
                 If Not IsDBNull(dr("最終番号")) Then
@@ -681,7 +668,6 @@ Module CallaNoDB00
             If dr IsNot Nothing Then dr.Close()
             If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
-            retn = -1
             ER_Code = excText.Message
             ' A missing 和暦マスタ gives 0, so the result is Para, not the Para - 99 that KyuH001_MaxNo
             ' and KyuH002_MaxNo return.
@@ -698,9 +684,8 @@ Module CallaNoDB00
     Public Function 和暦_Open(ByVal TblName As String, ByVal act As Integer) As Integer
         Dim Fsel, tblname1, st As String
         st = "" : tblname1 = "" : Fsel = ""
-        Dim W_Int As Integer
         Dim lrecCNT As Long : lrecCNT = 0
-        W_Int = 0 : 和暦_Open = 0
+        和暦_Open = 0
 
         If Len(Trim(TblName)) > 0 Then
             tblname1 = TblName

@@ -19,7 +19,6 @@ Module CallaNoDBP0
         Dim dr As OleDbDataReader
         Dim tblname1, st As String
 
-        Dim retn As Integer : retn = 0
 
         FormSrv.Access_JetSET(PDAT)
         KyuP00_Max = 0
@@ -61,7 +60,6 @@ Module CallaNoDBP0
             If dr IsNot Nothing Then dr.Close()
             If wcn IsNot Nothing Then wcn.Close()
             '    処理コード
-            retn = -1
             PDAT.ER_String = excText.Message
             ' A missing table yields 0, the same as an empty one.
             If InStr(PDAT.ER_String, "見つかりません") <> 0 Then
@@ -100,9 +98,8 @@ Module CallaNoDBP0
         Dim i As Integer
         Dim Fsel, tblname1, st, st1, case1 As String
         st = "" : tblname1 = "" : Fsel = "" : st1 = ""
-        Dim W_Int As Integer
         Dim lrecCNT As Long : lrecCNT = 0
-        W_Int = 0 : KyuP001_Open = 0
+        KyuP001_Open = 0
 
         If Len(Trim(TblName)) > 0 Then
             tblname1 = TblName

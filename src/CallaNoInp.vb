@@ -187,13 +187,11 @@ Module CallaNoInp
         Dim cmd As OleDbCommand
         Dim Myconnection As OleDbConnection
         Dim Myreader As OleDbDataReader
-        Dim xx As Integer
         Dim Ssql As String
         Dim Sts As Integer
         ' No key check: 登録番号 is queried as given. Returns 0 with DA filled when found, 1 when not,
         ' -1 on error.
         Sts = 0
-        xx = 0
         Call FormSrv.Access_JetSET(MDBDBA)
         DAB = DA
         Ssql = "Select * FROM " & DBTableName
@@ -238,13 +236,11 @@ Module CallaNoInp
         Dim cmd As OleDbCommand
         Dim Myconnection As OleDbConnection
         Dim Myreader As OleDbDataReader
-        Dim xx As Integer
         Dim Ssql As String
         Dim Sts As Integer
         ' No key check: 登録番号 is queried as given. Returns 0 with DA filled when found, 1 when not,
         ' -1 on error.
         Sts = 0
-        xx = 0
         Call FormSrv.Access_JetSET(MDBDBA)
         DAB = DA
         Ssql = "Select * FROM " & DBTableName
@@ -403,7 +399,6 @@ Module CallaNoInp
         Dim im As Integer
         Dim id As Integer
         Dim NGNO As Integer
-        Dim Sts As Integer
         Call FormSrv.Access_JetSET(MDBDBA)
         Call CallaNoClear.和暦_Clear(DAB)
         NGNO = 0
@@ -428,7 +423,6 @@ Module CallaNoInp
             ' Only the first matching row is read and the query has no ORDER BY, so if two era
             ' ranges cover the same date, which one wins is not fixed.
             If Myreader.Read Then
-                Sts = 0
                 Call CallaNoClear.和暦_Clear(DAB)
                 '西暦
                 If IsDBNull(Myreader.Item("開始西暦")) = False Then
@@ -457,14 +451,13 @@ Module CallaNoInp
             End With
             DAB.ER_String = ""
         Catch ex As Exception
-            Sts = -1
             DAB.ER_String = ex.Message
             If InStr(DAB.ER_String, "見つかりません") = 0 Then
                 MessageBox.Show(DAB.ER_String & vbLf & " テーブル '" & DBTableName & " エラー", "エラー", _
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End Try
-        ' The result is the era number, not Sts. It is 0 when no era covers the date, the row has
+        ' The result is the era number. It is 0 when no era covers the date, the row has
         ' no 年号NO, or the query fails, and -1 only for years before 1900. Rymd stays "" unless a
         ' row with 開始西暦 is found and Sno is 0 or 1.
         Return NGNO

@@ -251,7 +251,6 @@ Module CallaNoIns
         Dim i As Integer
         Dim WTBL As String
         Dim RSTR As String
-        Dim FMDCK As Long
         Dim TblName As String
         Dim KOBJ As FormSrv.MDBDB_F
 
@@ -259,7 +258,6 @@ Module CallaNoIns
         明細_GINS = 0
         WTBL = ""
         RSTR = ""
-        FMDCK = 0
         TblName = "明細マスタ"
 
         ' As in 従業員_GINS, KOBJ must be filled before the connection is built in the Try.

@@ -15,7 +15,6 @@ Module CallaNoInsP
         Dim i As Integer
         Dim WTBL As String
         Dim RSTR As String
-        Dim lngCnt As Long
 
 
         給与_GPINS = 0
@@ -24,7 +23,6 @@ Module CallaNoInsP
         SQLSTR = ""
         WTBL = ""
         RSTR = ""
-        lngCnt = 0
 
         If Len(Trim(TblName)) > 0 Then
             SQLSTR = TblName

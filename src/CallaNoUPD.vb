@@ -38,11 +38,9 @@ Module CallaNoUPD
         Dim MyOleDbCon As System.Data.OleDb.OleDbConnection
         Dim MyOleDBcmd As System.Data.OleDb.OleDbCommand
         Dim Err_FLG As Integer
-        Dim ii As Integer
 
         TBLNAME = "和暦マスタ"
         Err_FLG = 0
-        ii = 0
 
         Access_JetSET(db)
         DA.ER_String = ""

@@ -203,12 +203,9 @@ Public Class Form001
     Private Function Data_DEL(ByRef DA As CallaNoType.明細_F) As Integer
         ' 各項目初期化 
         Dim BC As CallaNoType.明細_F
-        Dim ErCode, Sno, Len_Cnt, RecvCount As Integer
+        Dim ErCode As Integer
         ' 初期処理
         ErCode = 0
-        Sno = 0
-        Len_Cnt = 0
-        RecvCount = 0
         ' 構造体クリア
         CallaNoClear.明細_Clear(BC, 0)
         BC = DA
@@ -228,12 +225,11 @@ Public Class Form001
     ''' </summary>
     Private Function Data_Act(ByRef DA As CallaNoType.明細_F) As Integer
         Dim BC As CallaNoType.明細_F
-        Dim RecvCount, ErCode, Sno, Len_Cnt As Integer
+        Dim RecvCount, ErCode, Sno As Integer
         ' 初期処理
         RecvCount = 0
         ErCode = 0
         Sno = 0
-        Len_Cnt = 0
 
         Dim BW As CallaNoType.明細_F
         Do
@@ -266,10 +262,9 @@ Public Class Form001
     ''' </summary>
     Private Function Inp_MChk(ByRef DA As CallaNoType.明細_F) As Integer
         Dim ErCode, Sno, HENSUU, Len_Cnt As Integer
-        Dim buf, LStr As String
+        Dim buf As String
         ' 初期処理
         Len_Cnt = 0
-        LStr = ""
         ErCode = 0
         HENSUU = 0
         ' 構造体クリア
@@ -356,7 +351,7 @@ Public Class Form001
         Dim OLDB As FormSrv.MDBDB_F      ' DBアクセス
         Dim BC As CallaNoType.明細_F        ' 明細マスタ
         Dim SJyu As CallaNoType.従業員_F  ' 従業員マスタ 
-        Dim ErCode, Len_Cnt, Sno, LNo, DNo, DayCnt, c_RecvCount As Integer
+        Dim ErCode, Sno, LNo, DNo, DayCnt, c_RecvCount As Integer
         Dim CMDB_Selstr, CMDB_From As String
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
@@ -364,7 +359,6 @@ Public Class Form001
         Dim Stime As Date = "00:00:00"
 
         ' 初期処理
-        Len_Cnt = 0
         Sno = 0
         Dim Lno_i As Integer = 0
         Dim LRecvCount As Integer = 0
@@ -555,20 +549,14 @@ Public Class Form001
     ''' </summary>
     Private Function 店_Input(ByRef DA As CallaNoType.店_F) As Integer
         Dim OLDB As FormSrv.MDBDB_F
-        Dim ErCode, Len_Cnt, Sno As Integer
+        Dim ErCode As Integer
         Dim CMDB_Selstr, CMDB_From As String
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
         Dim sDR As OleDbDataReader
         Dim CGDA As CallaNoType.店_F                ' GRID表用構造体
-        Dim TyoStr As String
 
-        Dim HeadCount As Integer = 0
         ' 初期処理
-        Len_Cnt = 0
-        Sno = 0
-        HeadCount = 0
-        TyoStr = ""
         Call FormSrv.Access_JetSET(OLDB)
         ErCode = 1
         ' 構造体クリア
@@ -654,18 +642,12 @@ Public Class Form001
         ' 構造体宣言
         Dim CGDA As CallaNoType.従業員_F           ' GRID表用構造体
         Dim OLDB As FormSrv.MDBDB_F             ' DBアクセス
-        Dim Len_Cnt, Sno, ErCode As Integer
+        Dim ErCode As Integer
         Dim CMDB_Selstr, CMDB_From As String
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
         Dim sDR As OleDbDataReader
-        Dim TyoStr As String
-        Dim HeadCount As Integer = 0
         ' 初期処理
-        Len_Cnt = 0
-        Sno = 0
-        HeadCount = 0
-        TyoStr = ""
 
         '-------
         ' ACCESS 初期処理
@@ -833,13 +815,10 @@ Public Class Form001
 
         ' 初期処理
         Dim CHKCol As Integer = 2
-        Dim ErCode, LErCode As Integer
-        Dim LL As Single = 0
+        Dim ErCode As Integer
         ' 初期処理
         ErCode = 0
-        LErCode = 0
         tmp = 0
-        LL = 0
         ErCode = 0
 
         ' The first editable column is 2 (break) when breaks are on, and 3 (start of shift 1)
@@ -1304,7 +1283,7 @@ Public Class Form001
     ''' </summary>
     Private Function 店_Aditm() As Integer
         Dim OLDB As FormSrv.MDBDB_F
-        Dim ErCode, Len_Cnt As Integer
+        Dim ErCode As Integer
         Dim CMDB_Selstr, CMDB_From As String
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
@@ -1312,7 +1291,6 @@ Public Class Form001
         Dim CGDA As CallaNoType.店_F                ' GRID表用構造体
 
         ' 初期処理
-        Len_Cnt = 0
         ErCode = 0
         '-------
         ' ACCESS 初期処理
@@ -1398,14 +1376,13 @@ Public Class Form001
         ' 構造体宣言
         Dim CGDA As CallaNoType.従業員_F           ' GRID表用構造体
         Dim OLDB As FormSrv.MDBDB_F             ' DBアクセス
-        Dim Len_Cnt, ErCode As Integer
+        Dim ErCode As Integer
         Dim CMDB_Selstr, CMDB_From As String
         Dim sCmd As OleDbCommand
         Dim sCon As OleDbConnection
         Dim sDR As OleDbDataReader
 
         ' 初期処理
-        Len_Cnt = 0
         ErCode = 0
         '-------
         ' ACCESS 初期処理
@@ -1478,10 +1455,9 @@ Public Class Form001
     Private Function File_Open() As Integer
         ' 初期処理
         Dim Sno, ErCode As Integer
-        Dim Wbuf, WStr As String
+        Dim WStr As String
         ' 初期処理
         WStr = ""
-        Wbuf = ""
         ErCode = 0
         Sno = 0
 
@@ -2094,13 +2070,12 @@ Public Class Form001
 
         '4. Clickイベントハンドラ
         ' 処理：
-        Dim Sno, P_Moode, RecvCount As Integer
+        Dim Sno, RecvCount As Integer
         Dim SJyu As CallaNoType.従業員_F       ' 従業員マスタ
         Dim SumArr As CallaNoType.明細_F       ' Work変数
         ' 初期処理
         Dim HENSUU As Integer = 0
         Dim CHKCol As Integer = 2
-        P_Moode = 2
         RecvCount = 0
         If setting(1) = 0 Then
             Exit Sub
@@ -2445,11 +2420,8 @@ Public Class Form001
         Dim SumArr As CallaNoType.明細_F       ' Work変数
 
         ' 初期処理
-        Dim Len_Cnt As Integer
-        ' 初期処理
 
         RecvCount = 0
-        Len_Cnt = 0         ' KEY MOVE
         ' 関数CAL 入力値チェック
         RecvCount = Inp_MChk(SumArr)
 
@@ -2457,19 +2429,12 @@ Public Class Form001
             Exit Sub
         End If
 
-        Dim CHCHK As Integer = 2
 
         ' INPUT CHK
         Dim ADSyo As Integer = 0
         With Keisan_Chk
             If .Checked = True Then
                 ADSyo = 1
-            End If
-        End With
-        '休憩
-        With Kyu_chk
-            If (.Checked) = False Then
-                CHCHK = 3
             End If
         End With
         meidat.Rows(e.RowIndex).ErrorText = String.Empty
@@ -2626,14 +2591,12 @@ ENDPOINT:
     ''' </summary>
     Private Sub Tcode_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles Tcode.PreviewKeyDown
         ' 従業員
-        Dim RecvCount, ErCode, Sno, P_Moode As Integer
+        Dim ErCode, Sno As Integer
         Dim SJyu As CallaNoType.従業員_F       ' Work変数
         Dim SumArr As CallaNoType.明細_F       ' Work変数
         Dim CHKCol As Integer = 2
 
-        P_Moode = 1
         ErCode = 0
-        RecvCount = 0
 
         Call CallaNoClear.従業員_Clear(SJyu)
         If e.KeyData = Keys.Enter Or e.KeyData = Keys.Tab Then

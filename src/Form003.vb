@@ -855,7 +855,6 @@ Public Class Form003
         Dim WM金種 As 金種_F
         Dim WM給与 As 給与_F
         Dim DB As MDBDB_F
-        Dim WMst As String = ""
         Dim wkTotal As Long = 0
         Dim ResEndS As 金種_F
 
@@ -904,7 +903,6 @@ Public Class Form003
 
         SqlSt = SqlSt & " ORDER BY MEI.従業員NO"
 
-        WMst = ""
 
         Try
             Con = New OleDbConnection(DB.MDB_DBConection)

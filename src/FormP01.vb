@@ -384,11 +384,9 @@ Public Class FormP01
     Private Function File_Open() As Integer
         Dim intWK1 As Integer
         Dim stPass As String = ""
-        Dim stFName As String = ""
         Dim rtn As Integer = 0
 
         stPass = ""
-        stFName = ""
         rtn = 0
 
         For intWK1 = 0 To 2
@@ -416,12 +414,10 @@ Public Class FormP01
     '*****************************************
     Private Function File_POpen() As Integer
         Dim stPass As String = ""
-        Dim stFName As String = ""
         Dim intWK1 As Integer
         Dim rtn As Integer = 0
 
         stPass = "従業員一覧"
-        stFName = ""
         rtn = 0
 
         For intWK1 = 0 To 1

@@ -226,7 +226,6 @@ Err_CHK:
         Dim MyConnection As System.Data.OleDb.OleDbConnection
         Dim ORDReader As System.Data.OleDb.OleDbDataReader
         Dim CMDSTR As String
-        Dim LC As Integer = 0
         Dim RecordCount As Long = 0
         CMDSTR = ""
         DBPATH = ""
@@ -266,7 +265,6 @@ Err_CHK:
         Catch oExcept As Exception
             If ORDReader IsNot Nothing Then ORDReader.Close()
             If MyConnection IsNot Nothing Then MyConnection.Close()
-            LC = 1
             E_String = oExcept.Message
             ' Only this message text maps to 0. Any other wording, including the same error in
             ' another language, returns 99.
@@ -286,7 +284,6 @@ Err_CHK:
         Dim MyConnection As System.Data.OleDb.OleDbConnection
         Dim ORDReader As System.Data.OleDb.OleDbDataReader
         Dim CMDSTR As String
-        Dim LC As Integer = 0
         Dim RecordCount As Long = 0
         CMDSTR = ""
         DBPATH = ""
@@ -322,7 +319,6 @@ Err_CHK:
         Catch oExcept As Exception
             If ORDReader IsNot Nothing Then ORDReader.Close()
             If MyConnection IsNot Nothing Then MyConnection.Close()
-            LC = 1
             E_String = oExcept.Message
             If InStr(E_String, "見つかりません") <> 0 Then
                 RecordCount = 0
@@ -379,11 +375,9 @@ Err_CHK:
         Dim LC As Integer
         Dim LD As Integer
         Dim LE As Integer
-        Dim ER_String As String
         Dim DirName1 As String
         Dim DirName2 As String
         Dim DA As FormSrv.MDBDB_F
-        ER_String = ""
         On Error GoTo Err_CHK
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         VALMEDEX_SV = 0

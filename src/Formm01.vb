@@ -272,7 +272,6 @@ Public Class Formm01
         Dim sql As String
         Dim wTblName As String
         Dim MaxNO As Integer = 0
-        Dim Err_Modify As Integer = 0
 
         '接続文字列取得
         FormSrv.Access_JetSET(scmBB)
@@ -318,7 +317,6 @@ Public Class Formm01
             If Rs IsNot Nothing Then Rs.Close()
             If Cnct IsNot Nothing Then Cnct.Close()
             '例外が発生
-            Err_Modify = 1
             MaxNO = 0
             Token = ex.Message
         End Try
@@ -666,10 +664,8 @@ Public Class Formm01
     ' ************************************************
     Private Function File_Open() As Integer
         Dim wLine As String
-        Dim Token As String
         Dim Err_Modify As Integer
         wLine = ""
-        Token = ""
         Err_Modify = 0
 
         For i As Integer = 0 To 1

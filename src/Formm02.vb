@@ -421,9 +421,7 @@ Public Class Formm02
         Dim sSel As String
         Dim StrRtn As String = ""
         Dim iRec As Integer = 0
-        Dim iRtn As Integer = 0
         iRec = 0
-        iRtn = 0
         Access_JetSET(Apath)
         iRec = 1
         wsql = "従業員マスタ"
@@ -438,7 +436,6 @@ Public Class Formm02
             cn.Open()
             dr = cm.ExecuteReader()
             If dr.Read = True Then
-                iRtn = 0
                 ' Max over no rows returns NULL, and that case keeps the default of 1.
                 If IsDBNull(dr("最大番号")) = False Then
                     iRec = dr("最大番号") + Pra
@@ -453,7 +450,6 @@ Public Class Formm02
             End With
             StrRtn = ""
         Catch ex As Exception
-            iRtn = -1
             StrRtn = ex.Message
             If InStr(StrRtn, "見つかりません") = 0 Then
                 Dim msg As String
@@ -646,12 +642,10 @@ Public Class Formm02
     ''' result. TDA is rebuilt from the form, not taken from DA.
     ''' </summary>
     Private Function Data_Act(ByRef DA As 従業員_F, ByVal actno As Integer) As Integer
-        Dim chk As Integer = 0
         Dim iRtn As Integer = 0
         Dim WDA As 従業員_F
         Dim TDA As 従業員_F
         iRtn = 0
-        chk = 1
         従業員_Clear(WDA)
         WDA = DA
         iRtn = 従業員_Ginput(WDA)
@@ -1080,11 +1074,9 @@ Public Class Formm02
     Private Function File_Open() As Integer
         Dim iRec As Integer = 0
         Dim Uri_str As String = ""
-        Dim iMax As Long = 0
         Dim iTable As Integer = 0
         iRec = 0
         Uri_str = ""
-        iMax = 0
         iTable = 0
         For iRec = 0 To 2
             Select Case iRec
@@ -1170,9 +1162,7 @@ Public Class Formm02
         Dim WDA As 従業員_F
         Dim icnt As Integer = 0
         Dim iRtn As Integer = 0
-        Dim StrRtn As String = ""
 
-        StrRtn = ""
         '  選択されている行数
         icnt = meidat.Rows.GetRowCount(DataGridViewElementStates.Selected)
 

@@ -124,12 +124,9 @@ Module Report
 	Public Function CrystalCallXls(ByVal CrystalReport As Object, ByVal dbname As String, ByVal repName As String, ByVal XlsName As String) As Integer
 		Dim ERR_MSG As String
 		
-		Dim Csql As String
 		
-		Csql = ""
 		ERR_MSG = ""
 		
-		Csql = "TEST"
 		CrystalCallXls = 0
 		
 		Try
