@@ -214,7 +214,6 @@ Module CallaNoInp
             With cmd
                 .Connection = Nothing
                 .Transaction = Nothing
-                .Transaction = Nothing
             End With
             DAB.ER_String = ""
         Catch ex As Exception
@@ -262,7 +261,6 @@ Module CallaNoInp
             Myconnection.Close()
             With cmd
                 .Connection = Nothing
-                .Transaction = Nothing
                 .Transaction = Nothing
             End With
             DAB.ER_String = ""

@@ -192,8 +192,6 @@ Public Class Form001
                 End Select
             Next
         End With
-        With TKyuTotal
-        End With
 
     End Sub
     ''' <summary>
@@ -377,8 +375,6 @@ Public Class Form001
         CallaNoClear.明細_Clear(BC, 0)
         ' 行数 クリア
         LMAXROW = 0
-        With meidat
-        End With
 
         ' データ操作 実行　読込み
         For Sno = 0 To 2
@@ -964,9 +960,6 @@ Public Class Form001
                 '変数[就業][残業]クリア
                 DA.就業(LFNo) = 0
                 DA.残業(LFNo) = 0
-
-                If .RowCount - 1 = i Then
-                End If
 
                 ' 1 始業時間　1
                 If DA.D_有無(0, 0) = 0 And DA.D_有無(0, 1) = 0 Then
@@ -2560,8 +2553,6 @@ ENDPOINT:
     End Sub
 
     Private Sub meidat_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles meidat.PreviewKeyDown
-        With meidat
-        End With
     End Sub
 
     ''' <summary>

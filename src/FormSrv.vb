@@ -449,11 +449,6 @@ Err_CHK:
 
             End Select
             If LE = 0 Then
-                Select Case LCNT
-                    Case 0
-                    Case 1
-                    Case Else
-                End Select
                 LD = Table_Set()
             End If
 

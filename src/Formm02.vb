@@ -267,10 +267,6 @@ Public Class Formm02
         End With
     End Sub
     Private Sub Data_Disp(ByVal DA As 従業員_F)
-        With NCode
-        End With
-        With TMName
-        End With
         With Tcode
             .Text = skanma(DA.従業員NO, .MaxLength, 0)
         End With

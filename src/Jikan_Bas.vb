@@ -10,7 +10,6 @@ Module Jikan_Bas
         Dim StoreS As String
 
         DefHouS = "0"
-        DefHouS = "0"
 
         StoreS = Right$("0000" & CStr(就業Sng), 4)
 
@@ -38,7 +37,6 @@ Module Jikan_Bas
         Dim DefMinS As String
         Dim StoreS As String
 
-        DefHouS = "0"
         DefHouS = "0"
 
         StoreS = Right$("0000" & CStr(残業Sng), 4)
@@ -70,7 +68,6 @@ Module Jikan_Bas
         Dim DefMinS As String
         Dim StoreS As String
 
-        DefHouS = "0"
         DefHouS = "0"
 
         StoreS = Right$("0000" & CStr(休憩Sng), 4)

@@ -75,8 +75,6 @@ Module LibMain
         Smsg = ""
         R = 0
 
-        R = 0
-
         Ftype = ""
         WPath = PathFname
         ' Dir with attribute 0 returns a name only when a matching file exists, so a missing file
