@@ -2,8 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Data.OleDb
-Imports CrystalDecisions.Windows.Forms
-Imports CrystalDecisions.CrystalReports.Engine
 
 Module CallaNoDBP0
 

@@ -2,11 +2,8 @@ Option Strict Off
 Option Explicit On
 
 Imports System
-Imports System.IO
-Imports System.Reflection
 Imports System.Windows.Forms
 
-Imports System.Data.OleDb
 Module FormSrv
     Public Const GLicense As String = "XXXX-XXXX-XXXX-XXXX-XXXX"
     Public Const GKEYNENAME As String = "pakyuyovb"

@@ -1,9 +1,6 @@
 Option Strict Off
 Option Explicit On 
 
-Imports System.Security.Cryptography
-Imports System.Runtime.InteropServices
-Imports System.Data.OleDb
 Imports System.Windows.Forms
 Imports System.Diagnostics
 

@@ -1,9 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports System.Data.OleDb
-Imports System.Runtime.InteropServices
 Imports VB = Microsoft.VisualBasic
-Imports CrystalDecisions
 
 Module LibMain
     '*******************************************

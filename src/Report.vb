@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On 
 
-Imports CrystalDecisions.CrystalReports.Engine
 Module Report
 	''' <summary>
 	''' Returns 0 when the report is shown and 1 on any failure. A connection error returns 1
