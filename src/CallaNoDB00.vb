@@ -115,8 +115,6 @@ Module CallaNoDB00
         Dim tblname1, st As String
         Dim I As Integer : I = 0
 
-
-
         FormSrv.Access_JetSET(PDAT)
         KyuH001_MaxNo = 0
 
